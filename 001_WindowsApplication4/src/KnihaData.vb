@@ -1,0 +1,475 @@
+Imports System
+Imports System.Data
+Imports System.Data.OleDb
+Imports System.Collections
+Imports System.IO
+Imports ChilkatZip2Lib
+
+Public Class KnihaData
+    Private m_connection As New OleDbConnection
+    Private m_dsKniha As DataSet
+    Private m_dsKnihy As DataSet
+    Private m_adapterKniha As OleDbDataAdapter
+    Private m_adapterKnihy As OleDbDataAdapter
+    Private m_aktualniZalozka As String = "#0001"
+    Private m_conStr As String
+    Private m_idKniha As String
+
+    Public Sub New(ByVal conStr As String)
+        m_conStr = conStr
+        m_connection = New OleDbConnection
+        m_connection.ConnectionString = conStr
+        m_dsKniha = New DataSet
+        m_dsKnihy = New DataSet
+        m_adapterKniha = New OleDbDataAdapter
+        m_adapterKnihy = New OleDbDataAdapter
+        Dim sqlSelectKniha As OleDbCommand = New OleDbCommand("SELECT * FROM kniha", m_connection)
+        Dim sqlSelectKnihy As OleDbCommand = New OleDbCommand("SELECT * FROM knihy", m_connection)
+        sqlSelectKniha.CommandTimeout = 30
+        sqlSelectKnihy.CommandTimeout = 30
+        ' On failure the message is shown and the object is still created with empty data sets.
+        ' Later methods that read Tables("kniha") or Tables("knihy") then fail.
+        Try
+            m_connection.Open()
+            m_adapterKniha.SelectCommand = sqlSelectKniha
+            m_adapterKniha.Fill(m_dsKniha, "kniha")
+
+            m_adapterKnihy.SelectCommand = sqlSelectKnihy
+            m_adapterKnihy.Fill(m_dsKnihy, "knihy")
+
+            m_connection.Close()
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Information)
+            m_connection.Close()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Results land in tables named "kniha" and "knihy" whatever the queries select, and the other
+    ''' methods read columns through those table names.
+    ''' </summary>
+    Public Sub New(ByVal conStr As String, ByVal sqlSelectKniha As String, ByVal sqlSelectKnihy As String)
+        m_conStr = conStr
+        m_connection = New OleDbConnection
+        m_connection.ConnectionString = conStr
+        m_dsKniha = New DataSet
+        m_dsKnihy = New DataSet
+        m_adapterKniha = New OleDbDataAdapter
+        m_adapterKnihy = New OleDbDataAdapter
+        Dim comKniha As OleDbCommand = New OleDbCommand(sqlSelectKniha, m_connection)
+        Dim comKnihy As OleDbCommand = New OleDbCommand(sqlSelectKnihy, m_connection)
+        comKniha.CommandTimeout = 30
+        comKnihy.CommandTimeout = 30
+
+        Try
+            m_connection.Open()
+            m_adapterKniha.SelectCommand = comKniha
+            m_adapterKniha.Fill(m_dsKniha, "kniha")
+
+            m_adapterKnihy.SelectCommand = comKnihy
+            m_adapterKnihy.Fill(m_dsKnihy, "knihy")
+
+            m_connection.Close()
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Information)
+            m_connection.Close()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Only this constructor sets m_idKniha, which getKnihu needs for its book filter.
+    ''' </summary>
+    Public Sub New(ByVal conStr As String, ByVal idKnihy As String)
+        m_conStr = conStr
+        m_idKniha = idKnihy
+        m_connection = New OleDbConnection
+        m_connection.ConnectionString = conStr
+        m_dsKniha = New DataSet
+        m_dsKnihy = New DataSet
+        m_adapterKniha = New OleDbDataAdapter
+        m_adapterKnihy = New OleDbDataAdapter
+        Dim sqlSelectKniha As OleDbCommand = New OleDbCommand("SELECT * FROM kniha", m_connection)
+        Dim sqlSelectKnihy As OleDbCommand = New OleDbCommand("SELECT * FROM knihy", m_connection)
+        sqlSelectKniha.CommandTimeout = 30
+        sqlSelectKnihy.CommandTimeout = 30
+        Try
+            m_connection.Open()
+            m_adapterKniha.SelectCommand = sqlSelectKniha
+            m_adapterKniha.Fill(m_dsKniha, "kniha")
+
+            m_adapterKnihy.SelectCommand = sqlSelectKnihy
+            m_adapterKnihy.Fill(m_dsKnihy, "knihy")
+
+            m_connection.Close()
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Information)
+            m_connection.Close()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Maps each page value to the Czech title of its book, visiting books by cisloknihy and their
+    ''' rows by stranka.
+    ''' </summary>
+    Public Function getCdVypalSeznam() As Hashtable
+        Dim dvKniha As DataView = New DataView(m_dsKniha.Tables("kniha"))
+        Dim dvKnihy As DataView
+        Dim drKniha As DataRowView
+        Dim drKnihy As DataRowView
+        Dim jmeno As String
+        ' cislo is not reset for each book and starts at "0", so a first row with page "0" is
+        ' never added.
+        Dim cislo As String = "0"
+        Dim jmeno_knihy As String
+        Dim zalozkatmp As Hashtable = New Hashtable
+        dvKnihy = New DataView(m_dsKnihy.Tables("knihy"))
+        dvKnihy.Sort = "cisloknihy asc"
+        For i As Integer = 0 To dvKnihy.Table.Rows.Count - 1
+            drKnihy = dvKnihy(i)
+            jmeno = drKnihy.Item("cisloknihy").ToString()
+            jmeno_knihy = drKnihy.Item("nazev_ces").ToString()
+            dvKniha.RowFilter = "cisloknihy = '" + jmeno + "'"
+            dvKniha.Sort = "stranka asc"
+            For j As Integer = 0 To dvKniha.Count - 1
+                drKniha = dvKniha(j)
+                ' Column 7 is read by position, so reordering the columns of the kniha table
+                ' changes which value counts as the page.
+                Dim strank As String = drKniha(7)
+                If cislo <> strank Then
+                    ' Hashtable.Add throws on a duplicate key. Only consecutive rows with the same
+                    ' page are collapsed, so a page value that appears in two books or out of
+                    ' order fails here.
+                    zalozkatmp.Add(strank, jmeno_knihy.ToString)
+                    cislo = strank
+                End If
+            Next
+        Next
+        Return zalozkatmp
+    End Function
+
+    Public Function getKnihu() As Kniha
+        Dim vysledek As New Kniha(m_idKniha)
+        vysledek.NazevKnihyAng = m_dsKnihy.Tables("knihy").Rows(0)("nazev_ang")
+        vysledek.NazevKnihyCes = m_dsKnihy.Tables("knihy").Rows(0)("nazev_ces")
+        Try
+            m_connection.Open()
+            Dim sqlpocetStranMaxi As OleDbCommand = New OleDbCommand
+            sqlpocetStranMaxi.Connection = m_connection
+            sqlpocetStranMaxi.CommandText = "SELECT stranka FROM kniha ORDER BY stranka desc"
+            ' ExecuteScalar returns the first row, which under the descending order holds the
+            ' highest stranka.
+            Dim result As Object = sqlpocetStranMaxi.ExecuteScalar()
+            vysledek.CelkovyPocetStran = result
+            m_connection.Close()
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Information)
+            m_connection.Close()
+        End Try
+        Dim defaultView As DataView = New DataView(m_dsKniha.Tables("kniha"))
+        defaultView.Sort = "id asc"
+        ' Throws if the kniha table has no rows.
+        Dim drv As DataRowView = defaultView(0)
+        vysledek.CisloPrvniStrany = drv("stranka")
+        Dim helpbox As New System.Windows.Forms.RichTextBox
+        Dim stara As String = "Default"
+        Dim nova As Boolean = False
+        Dim starakapitola As Integer = 0
+        Dim helpView As DataView = Nothing
+
+        For i As Integer = 0 To defaultView.Count - 1
+            drv = defaultView(i)
+            Dim cisloknihy As Integer = drv("cisloknihy")
+            ' The first row of each new cisloknihy marks its page as the start of a new chapter.
+            If starakapitola <> cisloknihy Then
+                starakapitola = cisloknihy
+                nova = True
+            Else
+                nova = False
+            End If
+            ' Pages are cut where stranka changes from the previous row in id order. Rows of one
+            ' page that are not contiguous produce two Stranky entries.
+            If drv("stranka") <> stara Then
+                stara = drv("stranka")
+
+                ' A page needs both <book><page>.rtf and <book><page>c.rtf in Base.KnihaPath.
+                ' These exist only after getUnzipFile has extracted them.
+                If System.IO.File.Exists(Base.KnihaPath & drv("cisloknihy") & drv("stranka") & ".rtf") And _
+                    (System.IO.File.Exists(Base.KnihaPath & drv("cisloknihy") & drv("stranka") & "c.rtf")) Then
+                    helpView = New DataView(m_dsKniha.Tables("kniha"))
+                    ' The filter is by page only, so rows of any book that share this page value
+                    ' are added as sentences.
+                    helpView.RowFilter = "stranka='" & drv("stranka") & "'"
+                    helpView.Sort = "id asc"
+                    Dim str As New Stranky
+                    ' One RichTextBox serves both languages, so the English RTF must be read
+                    ' before the Czech file is loaded.
+                    helpbox.LoadFile(Base.KnihaPath & drv("cisloknihy") & drv("stranka") & ".rtf")
+                    Dim s As String = helpbox.Rtf()
+                    str.StrankaAng = s
+                    helpbox.LoadFile(Base.KnihaPath & drv("cisloknihy") & drv("stranka") & "c.rtf")
+                    str.StrankaCes = helpbox.Rtf()
+                    str.CisloStranky = drv("stranka")
+                    str.NovaKapitola = nova
+                    For j As Integer = 0 To helpView.Count - 1
+                        Dim helper As DataRowView = helpView(j)
+                        Dim novaVeta As New Veta(helper("idvety"), helper("id"))
+                        novaVeta.AdresarZvuku = helper("cisloknihy")
+                        novaVeta.CisloZvukuAng = helper("zvuk_ang")
+                        novaVeta.TextAng = helper("angveta")
+                        str.addVeta(novaVeta)
+                    Next
+                    vysledek.pridejStrankuRTF(str)
+                Else
+                    ' The page is skipped; the message shows the English path and whether the
+                    ' Czech file exists.
+                    System.Windows.Forms.MessageBox.Show("Nepodarilos se najit jeden z těchto souboru: " _
+                        & Base.KnihaPath & drv("cisloknihy") & drv("stranka") & ".rtf" & "   " & _
+                        System.IO.File.Exists(Base.KnihaPath & drv("cisloknihy") & drv("stranka") & "c.rtf"))
+                End If
+            End If
+        Next
+        helpbox.Dispose()
+        vysledek.NazevKnihyAng = m_dsKnihy.Tables("knihy").Rows(0)("nazev_ang")
+        vysledek.NazevKnihyCes = m_dsKnihy.Tables("knihy").Rows(0)("nazev_ces")
+        defaultView = New DataView(m_dsKniha.Tables("kniha"))
+        defaultView.RowFilter = "zalozka = 'true'"
+        ' When no row carries the bookmark, drv still holds the last row of the page loop, so
+        ' IdZalozky comes from that row.
+        If defaultView.Count <> 0 Then
+            drv = defaultView(0)
+        End If
+        ' helpView is assigned only when some page had both .rtf files; if none did, this line
+        ' throws. Refiltering it by book and taking row 0 makes the first sentence of m_idKniha
+        ' decide the current page.
+        helpView.RowFilter = "cisloknihy = '" + m_idKniha + "'"
+        Dim drvtmp2 As DataRowView = helpView(0)
+        vysledek.AktualniStranaCislo = drvtmp2("stranka")
+        vysledek.IdZalozky = drv.Item("idvety")
+        Return vysledek
+    End Function
+
+    Public Function getKapitolyKnihy() As ArrayList
+        Dim seznam As ArrayList = New ArrayList()
+        For i As Integer = 0 To m_dsKnihy.Tables("knihy").Rows.Count - 1
+            Dim kapitola As Kniha = New Kniha()
+            kapitola.IdKnihy = m_dsKnihy.Tables("knihy").Rows(i)("cisloknihy")
+            kapitola.NazevKnihyCes = m_dsKnihy.Tables("knihy").Rows(i)("nazev_ces")
+            kapitola.NazevKnihyAng = m_dsKnihy.Tables("knihy").Rows(i)("nazev_ang")
+            seznam.Add(kapitola)
+        Next
+        Return seznam
+    End Function
+
+    Public Function getDsKniha() As DataSet
+        Return Me.m_dsKniha
+    End Function
+
+    Public Function getdsKnihy() As DataSet
+        Return Me.m_dsKnihy
+    End Function
+
+    ''' <summary>
+    ''' Sets Base.AppPath as a side effect. Application.Exit returns to this method, so the steps
+    ''' after a failed check still run.
+    ''' </summary>
+    Public Shared Sub getUnzipFile()
+        Dim zip As New ChilkatZip2
+        Dim unlocked As Boolean
+        Base.AppPath = System.Windows.Forms.Application.StartupPath + "\"
+
+        unlocked = zip.UnlockComponent("CHILKAT_UNLOCK_CODE")
+        If (unlocked = False) Then
+            MsgBox(zip.LastErrorText)
+            System.Windows.Forms.Application.Exit()
+        End If
+
+        If zip.IsPasswordProtected(Base.AppPath + "knihy.zip") = 1 Then
+            zip.SetPassword("ZIP_PASSWORD")
+        End If
+
+        Dim successi As Boolean
+        If System.IO.File.Exists(Base.AppPath + "knihy.zip") Then
+            successi = zip.OpenZip(Base.AppPath + "knihy.zip")
+        Else
+            System.Windows.Forms.MessageBox.Show("Texty pro čtení nejsou dostupné. Je nutné přeinstalovat program", _
+            "www.rennelor.cz", System.Windows.Forms.MessageBoxButtons.OK)
+            System.Windows.Forms.Application.Exit()
+        End If
+
+        ' The folder is deleted and recreated on every call, so files extracted earlier are
+        ' removed before unzipping.
+        If Not System.IO.Directory.Exists(Base.KnihaPath) Then
+            System.IO.Directory.CreateDirectory(Base.KnihaPath)
+        Else
+            System.IO.Directory.Delete(Base.KnihaPath, True)
+            System.IO.Directory.CreateDirectory(Base.KnihaPath)
+        End If
+        Dim Numerus As Integer  'navratova hodnota - pocet danych souboru
+        Numerus = zip.Unzip(Base.KnihaPath)
+        If Numerus = -1 Then
+            MsgBox(zip.LastErrorText)
+            MsgBox("Soubor obsahující texty je poškozený.", MsgBoxStyle.Critical, "www.rennelor.cz")
+            System.Windows.Forms.Application.Exit()
+        End If
+
+    End Sub
+
+    ''' <summary>
+    ''' Clears every flagged bookmark, then flags idVety. Only the database changes; zalozka values
+    ''' in m_dsKniha stay as loaded until a new KnihaData fills them again.
+    ''' </summary>
+    Public Function aktualizaceZalozky(ByVal idVety As String)
+        Dim strw As String = ""
+        Dim stareIdVety As New ArrayList
+        Dim command As OleDbCommand
+        For i As Integer = 0 To m_dsKniha.Tables("kniha").Rows.Count - 1
+            If m_dsKniha.Tables("kniha").Rows(i)("zalozka") = True Then
+                strw = strw & "idvety=? or "
+                stareIdVety.Add(m_dsKniha.Tables("kniha").Rows(i)("idvety"))
+            End If
+
+
+        Next
+        Try
+            m_connection.Open()
+            command = New OleDbCommand
+            command.Connection = m_connection
+            If (strw.Length <> 0) Then
+                ' Drops the trailing "or " (three characters), so "idvety=? or idvety=? or "
+                ' becomes "idvety=? or idvety=? ".
+                strw = strw.Substring(0, strw.Length - 3)
+                command.CommandText = "UPDATE kniha SET zalozka=false WHERE " + strw
+                ' OLE DB binds ? placeholders by position, so values are added in the same order
+                ' the placeholders were written.
+                For Each hodnota As Object In stareIdVety
+                    command.Parameters.AddWithValue("?", hodnota)
+                Next
+                command.ExecuteNonQuery()
+                ' Cleared so the single placeholder below binds only the new id.
+                command.Parameters.Clear()
+            End If
+            command.CommandText = "UPDATE kniha SET zalozka=true WHERE idvety=?"
+            ' Nothing is sent as an empty string, never as a null parameter.
+            command.Parameters.AddWithValue("?", If(idVety, ""))
+            command.ExecuteNonQuery()
+            m_connection.Close()
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Information)
+            m_connection.Close()
+        End Try
+    End Function
+
+
+    ''' <summary>
+    ''' Returns Nothing when no row carries the bookmark. Otherwise builds all pages of all books in
+    ''' stranka order, with the bookmarked page and sentence marked.
+    ''' </summary>
+    Public Function vratKapitoluSeZalozkou()
+        Dim novaVeta As Veta
+        Dim idknihynaza As String
+        Dim newDataView As DataView
+        Dim newDataView3 As DataView
+        Dim drv As DataRowView
+        Dim idvety As String = ""
+        Dim starakapitola As Integer = 0
+        Dim zalozkastranka As Integer
+        newDataView = New DataView(m_dsKniha.Tables("kniha"))
+        newDataView.RowFilter = "zalozka = true"
+        If newDataView.Count = 0 Then
+            Return Nothing
+        End If
+        drv = newDataView(0)
+        idknihynaza = drv.Item("cisloknihy")
+        Dim vysledek As New Kniha(idknihynaza)
+        newDataView.RowFilter = ""
+        newDataView.Sort = "stranka desc"
+        drv = newDataView(0)
+        vysledek.CelkovyPocetStran = drv.Item("stranka")
+        newDataView.RowFilter = "cisloknihy ='" + idknihynaza + "'"
+        newDataView.Sort = "stranka desc"
+        drv = newDataView(0)
+        ' IdZalozky receives the book number here, not a sentence id.
+        vysledek.IdZalozky = idknihynaza
+        newDataView.Sort = "id asc"
+        newDataView.RowFilter = ""
+        ' Only this last Sort and the cleared filter take effect, so the loop below walks every
+        ' row by stranka.
+        newDataView.Sort = "stranka asc"
+        drv = newDataView(0)
+        vysledek.CisloPrvniStrany = drv("stranka")
+        ' Titles always come from the first knihy row in table order, whichever book carries the
+        ' bookmark.
+        Dim newDataView2 As New DataView(m_dsKnihy.Tables("knihy"))
+        Dim drv1 As DataRowView = newDataView2(0)
+        vysledek.NazevKnihyAng = drv1.Item("nazev_ang")
+        vysledek.NazevKnihyCes = drv1.Item("nazev_ces")
+
+        Dim helpbox As New System.Windows.Forms.RichTextBox
+        Dim stara As String = "Default"
+        Dim nova As Boolean = False
+        Dim starakapitolachap As Integer = 0
+        For i As Integer = 0 To newDataView.Count - 1
+            drv = newDataView(i)
+            Dim cisloknihy As Integer = drv("cisloknihy")
+            If starakapitolachap <> cisloknihy Then
+                starakapitolachap = cisloknihy
+                nova = True
+            Else
+                nova = False
+            End If
+            If drv.Item("zalozka") = True Then
+                zalozkastranka = i + 1
+            End If
+            If drv("stranka") <> stara Then
+                starakapitola = starakapitola + 1
+                stara = drv("stranka")
+
+                If System.IO.File.Exists(Base.KnihaPath & drv("cisloknihy") & drv("stranka") & ".rtf") And _
+                    (System.IO.File.Exists(Base.KnihaPath & drv("cisloknihy") & drv("stranka") & "c.rtf")) Then
+                    newDataView3 = New DataView(m_dsKniha.Tables("kniha"))
+                    newDataView3.RowFilter = "stranka='" & drv("stranka") & "'"
+                    newDataView3.Sort = "id asc"
+                    Dim str As New Stranky
+                    helpbox.LoadFile(Base.KnihaPath & drv("cisloknihy") & drv("stranka") & ".rtf")
+                    Dim s As String = helpbox.Rtf()
+                    str.StrankaAng = s
+                    helpbox.LoadFile(Base.KnihaPath & drv("cisloknihy") & drv("stranka") & "c.rtf")
+                    str.StrankaCes = helpbox.Rtf()
+                    str.CisloStranky = drv("stranka")
+                    str.NovaKapitola = nova
+                    For j As Integer = 0 To newDataView3.Count - 1
+                        drv = newDataView3(j)
+                        If drv.Item("zalozka") = True Then
+                            ' starakapitola counts each distinct page reached, including pages
+                            ' skipped for missing files. This is therefore the 1-based ordinal of
+                            ' the bookmarked page (the third page reached gives 3), not its
+                            ' stranka value as in getKnihu.
+                            vysledek.AktualniStranaCislo = starakapitola
+                            idvety = drv.Item("idvety")
+                        End If
+                        novaVeta = New Veta(drv("idvety"), drv("id"))
+                        novaVeta.AdresarZvuku = drv("cisloknihy")
+                        novaVeta.CisloZvukuAng = drv("zvuk_ang")
+                        novaVeta.TextAng = drv("angveta")
+                        str.addVeta(novaVeta)
+                    Next
+                    ' idvety is reset so that only the page holding the bookmark gets
+                    ' AktualniVetaID.
+                    If (idvety.Length <> 0) Then
+                        str.AktualniVetaID = idvety
+                        idvety = ""
+                    End If
+
+                    vysledek.pridejStrankuRTF(str)
+                Else
+                    System.Windows.Forms.MessageBox.Show("Nepodarilos se najit jeden z těchto souboru: " _
+                        & Base.KnihaPath & drv("cisloknihy") & drv("stranka") & ".rtf" & "   " & _
+                        System.IO.File.Exists(Base.KnihaPath & drv("cisloknihy") & drv("stranka") & "c.rtf"))
+                End If
+            End If
+        Next
+        helpbox.Dispose()
+        Return vysledek
+    End Function
+
+End Class
