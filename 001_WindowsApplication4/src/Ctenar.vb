@@ -173,7 +173,7 @@ Public Class Ctenar
             m_timerPodtrzeni.Stop()
         End If
 
-        If m_stranka.jeToPosledniVeta = False Then
+        If m_stranka.jeToPosledniVeta = False Or aktualneZopakovanyPocetVety < m_pocetOpakovaniVety Then
             If Not Me.Prehravac.DelkaAktualnihoZvuku = -1 Then
                 m_timerMain.Interval = Me.Prehravac.DelkaAktualnihoZvuku + m_mezeraMeziVetami
                 m_timerMain.Start()
@@ -184,7 +184,8 @@ Public Class Ctenar
                 MessageBox.Show("Chybi zvuk")
             End If
         Else
-            ' On the page's last sentence the main timer stops and the page-turn timer takes over.
+            ' After the last repetition of the page's last sentence the main timer stops and the
+            ' page-turn timer takes over.
             m_timerMain.Stop()
             m_timerOtocStranu.Interval = Me.Prehravac.DelkaAktualnihoZvuku + m_mezeraMeziVetami + 2000
             m_timerOtocStranu.Start()
@@ -274,7 +275,7 @@ Public Class Ctenar
                 m_timerPodtrzeni.Stop()
             End If
 
-            If m_stranka.jeToPosledniVeta = False Then
+            If m_stranka.jeToPosledniVeta = False Or aktualneZopakovanyPocetVety < m_pocetOpakovaniVety Then
                 If Not Me.Prehravac.DelkaAktualnihoZvuku = -1 Then
                     ' The main timer stays running; the new interval sets the wait before the next
                     ' tick.

@@ -74,7 +74,6 @@ Public Class FormCist
         RTBCes.Rtf = stranka.StrankaCes
 
         ctenar = New Ctenar(Me.RTBAng, Me.RTBCes, Me.kniha)
-        ctenar.MezeraMeziVetami = Me.TrackBarPauza.Value
         ' Set only by the three-argument constructor. The bookmarked sentences are marked red
         ' right after the page loads.
         If Me.zobrazZalozku Then
@@ -84,9 +83,10 @@ Public Class FormCist
         ' CisloStrankyZmena as it is passed.
         Me.strankaAng.Text = kniha.AktualniStranaCislo & "/" & kniha.CelkovyPocetStran & " cizí jazyk"
         Me.strankaCes.Text = kniha.AktualniStranaCislo & "/" & kniha.CelkovyPocetStran & " český jazyk"
-        ' cteniZXml may change the slider value. This runs after the pause has already been handed
-        ' to ctenar.
+        ' cteniZXml may change the slider value, so the pause is handed to ctenar after it, in
+        ' seconds as in TrackBarPauza_Scroll.
         cteniZXml()
+        ctenar.MezeraMeziVetami = TrackBarPauza.Value * 0.5
         ' Shows the pause in seconds, half a second per slider step.
         Me.LabelPauza.Text = TrackBarPauza.Value * 0.5 & " s"
         Dim pomoc As Point = Me.RTBAng.AutoScrollOffset
@@ -96,12 +96,11 @@ Public Class FormCist
     Private Sub ButtonVpred_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonVpred.Click
         If Not CteVetu Then
             If Not IsNothing(stranka) Then
-                ' The page being left gets setPrvniVetu before the next page is fetched. The null
-                ' checks cover a call that returned Nothing. In that case both boxes keep the old
-                ' text and stranka stays Nothing.
+                ' The page being left gets setPrvniVetu before the next page is fetched. Past the
+                ' last page the call returns Nothing, and stranka stays the current page.
                 stranka.setPrvniVetu()
             End If
-            stranka = kniha.vratDalsiStrankuRtf()
+            stranka = If(kniha.vratDalsiStrankuRtf(), kniha.vratAktualniStranku())
             If Not IsNothing(stranka) Then
                 RTBAng.Rtf = stranka.StrankaAng
                 RTBCes.Rtf = stranka.StrankaCes
@@ -117,7 +116,7 @@ Public Class FormCist
                 ' Same page handling as in ButtonVpred_Click, going backwards.
                 stranka.setPrvniVetu()
             End If
-            stranka = kniha.vratPredchoziStrankuRtf()
+            stranka = If(kniha.vratPredchoziStrankuRtf(), kniha.vratAktualniStranku())
             If Not IsNothing(stranka) Then
                 RTBAng.Rtf = stranka.StrankaAng
                 RTBCes.Rtf = stranka.StrankaCes

@@ -3,6 +3,7 @@ Option Explicit On
 Imports System.ComponentModel
 Imports System.Data
 Imports System.Threading
+Imports WindowsApplication4.Base
 Public Class FormStavZpracovaniCD
     ''' <summary>
     ''' Progress snapshot for the dialog. One instance is shared by both workers and passed as
@@ -92,10 +93,10 @@ Public Class FormStavZpracovaniCD
         Private Shared _regLine As Text.RegularExpressions.Regex = _
              New Text.RegularExpressions.Regex( _
                  "(\d+)/(\d+)\D+(\d+)\D+([\d:]+)\D+([\d:]+)\D+([\d:]+)\D+([\d:]+)\D+([\d\.]+)\D+([\d:]+)", _
-                 Text.RegularExpressions.RegexOptions.Compiled Or _
-                  Text.RegularExpressions.RegexOptions.CultureInvariant Or _
-                  Text.RegularExpressions.RegexOptions.IgnorePatternWhitespace Or _
-                  Text.RegularExpressions.RegexOptions.IgnoreCase)
+                 System.Text.RegularExpressions.RegexOptions.Compiled Or _
+                  System.Text.RegularExpressions.RegexOptions.CultureInvariant Or _
+                  System.Text.RegularExpressions.RegexOptions.IgnorePatternWhitespace Or _
+                  System.Text.RegularExpressions.RegexOptions.IgnoreCase)
         Public Function prevedSoubory(ByVal soubory As PrevedSoubory)
             For i As Integer = 1 To soubory.pocetSouboru
                 Try

@@ -10,7 +10,7 @@ Public Class Stranky
     Private m_strankaCes As String  'slova str.ze ktere se skump.ecz
     ''' <summary>
     ''' Keys are the ordinals as strings, so the list sorts as text, with "10" before "2".
-    ''' getDalsiVetu and jeToPosledniVeta look sentences up by the same string form.
+    ''' getDalsiVetu looks sentences up by the same string form.
     ''' </summary>
     Private m_vety As New SortedList
     Private m_pocetVet As Integer = 0   'pocet vet str.
@@ -74,9 +74,9 @@ Public Class Stranky
     '' jestli je aktualni veta posledni
     Public ReadOnly Property jeToPosledniVeta() As Object
         Get
-            ' When the current ordinal is not a key, IndexOfKey returns -1, so an empty page
-            ' reports True (0 = 0).
-            If ((m_vety.IndexOfKey(m_poradiAktualniVety.ToString())) + 1) = m_pocetVet Then
+            ' Compares ordinals, not positions in the text-sorted list; an empty page reports True
+            ' (0 = 0).
+            If m_poradiAktualniVety = m_poradiPosledniVety Then
                 Return True
             Else
                 Return False

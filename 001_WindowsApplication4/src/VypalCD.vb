@@ -206,18 +206,18 @@ Public Class VypalCD
 
 
             ' The concatenation appends, so an existing file is deleted first. Substring(0, 3)
-            ' needs a name of at least three characters, and every page of one table shares these
-            ' three characters.
-            If IO.File.Exists(disk + ":\" & nazevSouboru.Substring(0, 3) & ".wav") Then IO.File.Delete(disk + ":\" & nazevSouboru.Substring(0, 3) & ".wav")
+            ' needs a name of at least three characters; the page is added so that each page of one
+            ' table has its own file.
+            If IO.File.Exists(disk + ":\" & nazevSouboru.Substring(0, 3) & "_" & stranka & ".wav") Then IO.File.Delete(disk + ":\" & nazevSouboru.Substring(0, 3) & "_" & stranka & ".wav")
 
             For a = 1 To temp
-                zretezitSoubory(disk + ":\smazfdsl\" + CStr(a) + ".wav", disk + ":\" & nazevSouboru.Substring(0, 3) & ".wav")
+                zretezitSoubory(disk + ":\smazfdsl\" + CStr(a) + ".wav", disk + ":\" & nazevSouboru.Substring(0, 3) & "_" & stranka & ".wav")
                 ' a / temp is a Double division that is narrowed to Integer for the event. For
                 ' example, 10 rows in 4 batches, after batch 2, gives 10 + 10 * 0.5 = 15 of 20.
                 RaiseEvent eventAktualniZvuk(table.Rows.Count + (table.Rows.Count * (a / temp)), (table.Rows.Count * 2))
             Next
 
-            pole(0) = disk + ":\" & nazevSouboru.Substring(0, 3)
+            pole(0) = disk + ":\" & nazevSouboru.Substring(0, 3) & "_" & stranka
             pole(1) = m_cilovySoubor + "\" + nazevSouboru
 
         Else

@@ -254,13 +254,168 @@ Public Class PrintComponent
         ApWord.Quit()
     End Sub
 
+    ''' <summary>
+    ''' Study cards, three to a row: the first table holds the English fronts, the second, on the
+    ''' next page, the Czech backs with each row reversed, so that printed on both sides of the
+    ''' sheet every translation lands on the back of its word.
+    ''' </summary>
     Private Sub PrintCards(ByVal table As DataTable, ByVal SavePath As String)
+        Const CardsInRow As Integer = 3
+        Dim ApWord As New Word.Application
+        Dim doc As New Word.Document
+        Dim startoffset As Object
+        Dim endoffset As Object
+        startoffset = 0
+        endoffset = 0
+        Dim rngDoc As Word.Range = doc.Range(startoffset, endoffset)
 
+        Try
+            ApWord.Caption = "www.rennelor.example"
+            ApWord.UserName = "Rennelor"
+
+            rngDoc.InsertBefore("Kartičky")
+            rngDoc.Font.Name = "Verdana"
+            rngDoc.Font.Size = 16
+            'Vytvoření 5 prázdných odstavců
+            rngDoc.InsertParagraphAfter()
+            rngDoc.InsertParagraphAfter()
+            rngDoc.InsertParagraphAfter()
+            rngDoc.InsertParagraphAfter()
+            rngDoc.InsertParagraphAfter()
+
+            Dim myParagraph As Integer
+            Dim myRange As Word.Range
+            Dim tab As Word.Table
+            Dim i, j As Integer
+            'j = 1 přední strana, j = 2 zadní strana
+            For j = 1 To 2
+                If j = 2 Then
+                    'Zadní strana začíná novou stránkou (vbFormFeed je v textu zalomení stránky)
+                    myParagraph = doc.Paragraphs.Count - 1
+                    myRange = doc.Paragraphs(myParagraph).Range
+                    myRange.InsertBefore(vbFormFeed & "Kartičky - zadní strana")
+                    myRange.Font.Name = "Verdana"
+                    myRange.Font.Size = 16
+                    rngDoc.InsertParagraphAfter()
+                    rngDoc.InsertParagraphAfter()
+                    rngDoc.InsertParagraphAfter()
+                    rngDoc.InsertParagraphAfter()
+                End If
+                myParagraph = doc.Paragraphs.Count - 3
+                myRange = doc.Paragraphs(myParagraph).Range
+                doc.Tables.Add(myRange, (table.Rows.Count + CardsInRow - 1) \ CardsInRow, CardsInRow)
+
+                tab = doc.Tables(j)
+                tab.Range.Font.Size = 14
+                'Ohraničení kartiček (čáry pro stříhání)
+                tab.Borders.InsideLineStyle = Word.WdLineStyle.wdLineStyleSingle
+                tab.Borders.InsideLineWidth = Word.WdLineWidth.wdLineWidth050pt
+                tab.Borders.InsideColorIndex = Word.WdColorIndex.wdBlack
+                tab.Borders.OutsideLineStyle = Word.WdLineStyle.wdLineStyleSingle
+                tab.Borders.OutsideLineWidth = Word.WdLineWidth.wdLineWidth050pt
+                tab.Borders.OutsideColorIndex = Word.WdColorIndex.wdBlack
+                tab.TopPadding = ApWord.CentimetersToPoints(1.5)
+                tab.BottomPadding = ApWord.CentimetersToPoints(1.5)
+
+                For i = 0 To table.Rows.Count - 1
+                    If j = 1 Then
+                        tab.Cell(i \ CardsInRow + 1, i Mod CardsInRow + 1).Range.Text = table.Rows.Item(i).Item(m_TableProperties.NameAngColumn)
+                    Else
+                        tab.Cell(i \ CardsInRow + 1, CardsInRow - i Mod CardsInRow).Range.Text = table.Rows.Item(i).Item(m_TableProperties.NameCesColumn)
+                    End If
+                Next
+                tab.Columns.SetWidth(ApWord.CentimetersToPoints(5.3), Word.WdRulerStyle.wdAdjustProportional)
+            Next
+
+            doc.SaveAs(SavePath)
+            MsgBox("Tisk proběhl v pořádku", vbInformation)
+
+        Catch generatedExceptionName As Exception
+            MsgBox(generatedExceptionName.Message, vbInformation)
+        End Try
+
+        ApWord.Quit()
     End Sub
 
 
+    ''' <summary>
+    ''' A test: the first table numbers the English words and leaves a cell for each answer; the
+    ''' second, on the next page, is the key with the Czech words under the same numbers.
+    ''' </summary>
     Private Sub PrintTest(ByVal table As DataTable, ByVal SavePath As String)
+        Dim ApWord As New Word.Application
+        Dim doc As New Word.Document
+        Dim startoffset As Object
+        Dim endoffset As Object
+        startoffset = 0
+        endoffset = 0
+        Dim rngDoc As Word.Range = doc.Range(startoffset, endoffset)
 
+        Try
+            ApWord.Caption = "www.rennelor.example"
+            ApWord.UserName = "Rennelor"
+
+            rngDoc.InsertBefore("Test")
+            rngDoc.Font.Name = "Verdana"
+            rngDoc.Font.Size = 16
+            'Vytvoření 5 prázdných odstavců
+            rngDoc.InsertParagraphAfter()
+            rngDoc.InsertParagraphAfter()
+            rngDoc.InsertParagraphAfter()
+            rngDoc.InsertParagraphAfter()
+            rngDoc.InsertParagraphAfter()
+
+            Dim myParagraph As Integer
+            Dim myRange As Word.Range
+            Dim tab As Word.Table
+            Dim i, j As Integer
+            'j = 1 otázky (číslo, slovo, místo pro odpověď), j = 2 řešení (číslo, překlad)
+            For j = 1 To 2
+                If j = 2 Then
+                    myParagraph = doc.Paragraphs.Count - 1
+                    myRange = doc.Paragraphs(myParagraph).Range
+                    myRange.InsertBefore(vbFormFeed & "Řešení")
+                    myRange.Font.Name = "Verdana"
+                    myRange.Font.Size = 16
+                    rngDoc.InsertParagraphAfter()
+                    rngDoc.InsertParagraphAfter()
+                    rngDoc.InsertParagraphAfter()
+                    rngDoc.InsertParagraphAfter()
+                End If
+                myParagraph = doc.Paragraphs.Count - 3
+                myRange = doc.Paragraphs(myParagraph).Range
+                doc.Tables.Add(myRange, table.Rows.Count, If(j = 1, 3, 2))
+
+                tab = doc.Tables(j)
+                tab.Range.Font.Size = 12
+                tab.Columns.DistributeWidth()
+                tab.Borders.InsideLineStyle = Word.WdLineStyle.wdLineStyleSingle
+                tab.Borders.InsideLineWidth = Word.WdLineWidth.wdLineWidth050pt
+                tab.Borders.InsideColorIndex = Word.WdColorIndex.wdBlack
+                tab.Borders.OutsideLineStyle = Word.WdLineStyle.wdLineStyleSingle
+                tab.Borders.OutsideLineWidth = Word.WdLineWidth.wdLineWidth050pt
+                tab.Borders.OutsideColorIndex = Word.WdColorIndex.wdBlack
+                tab.TopPadding = ApWord.CentimetersToPoints(0.5)
+                tab.BottomPadding = ApWord.CentimetersToPoints(0.5)
+
+                For i = 0 To table.Rows.Count - 1
+                    tab.Cell(i + 1, 1).Range.Text = (i + 1) & "."
+                    If j = 1 Then
+                        tab.Cell(i + 1, 2).Range.Text = table.Rows.Item(i).Item(m_TableProperties.NameAngColumn)
+                    Else
+                        tab.Cell(i + 1, 2).Range.Text = table.Rows.Item(i).Item(m_TableProperties.NameCesColumn)
+                    End If
+                Next
+            Next
+
+            doc.SaveAs(SavePath)
+            MsgBox("Tisk proběhl v pořádku", vbInformation)
+
+        Catch generatedExceptionName As Exception
+            MsgBox(generatedExceptionName.Message, vbInformation)
+        End Try
+
+        ApWord.Quit()
     End Sub
 
 
