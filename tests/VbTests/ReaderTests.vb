@@ -253,7 +253,7 @@ Public Class ReaderTests
             Application.DoEvents()
         End Try
         Assert.Equal(2, zpravy.Count)
-        Assert.StartsWith("Zbývá Vám počet spuštění", zpravy(0))
+        Assert.StartsWith("Zbývá Vám počet spuštění 14.", zpravy(0))
         Assert.Contains("licence", zpravy(1))
         Assert.Equal(s & "\", Base.AppPath)
         Assert.False(Directory.Exists(Path.Combine(s, "knihy")))
