@@ -236,9 +236,10 @@ Public Class FormUvod
         Dim path As String
 
         Dim id As Integer = 10
-        path = Base.AppPath & "tutorial.htm"
+        path = Chr(34) & Base.AppPath & "tutorial.htm" & Chr(34)
         Dim helpProcess As New Process
-        ' explorer.exe opens the file with the shell's default handler for .htm.
+        ' explorer.exe opens the file with the shell's default handler for .htm. The path is quoted
+        ' so that it stays one argument, with its backslashes and spaces.
         Call Process.Start("explorer.exe", path)
     End Sub
 

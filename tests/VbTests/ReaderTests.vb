@@ -229,6 +229,8 @@ Public Class ReaderTests
         Dim s As String = Slozka()
         Dim form As FormCist = Cist("001")
         Dim uvod As FormUvod = Application.OpenForms.OfType(Of FormUvod)().Single()
+        ' AppPath as the program sets it (KnihaData.getUnzipFile), ending in "\".
+        Base.AppPath = s & "\"
         Klikni(uvod, "ButtonHelp")
         Assert.Equal("winhlp32.exe: help file " & s & "/help.hlp, topic 10", Ukazal("winhlp32.exe"))
         Klikni(uvod, "PictureBoxTutorial")
