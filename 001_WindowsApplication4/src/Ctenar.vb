@@ -526,6 +526,13 @@ Public Class Ctenar
                     m_platnoAng.SelectionColor = Color.FromArgb(255, 117, 117)
 
                     m_platnoAng.Select(oznacVeta.zacatekAng, 0)
+                    ' The head ends here: the counters start from 0 as in the steady phase, which
+                    ' sentences under 27 characters skip straight to the tail phases.
+                    If oznacPismeno = 9 Then
+                        pom1 = 0
+                        pom2 = 0
+                        pom3 = 0
+                    End If
 
                 ' The steady phase ends at delkaVety-17 so the 17-character lead stays inside the
                 ' sentence. After tick n the cursor is start+n, so at n = delkaVety-17 the lead

@@ -120,6 +120,12 @@ Public Class ReadingTests
                                                                     Function(h) h.Count > 0 AndAlso stred(h.Last()), 5)
                                Assert.StartsWith("0-", pasy.First())
                                Assert.True(stred(pasy.Last()), String.Join(" ", pasy))
+                               ' The next sentence is under 27 characters: no steady phase, the tail
+                               ' phases follow the head's, and the band's start runs to the end.
+                               veta = "The dog waits at the door."
+                               pasy = Sleduj(Function() Pas(rtb, rtb.Text.IndexOf(veta), veta.Length),
+                                             Function(h) h.Count > 0 AndAlso CInt(h.Last().Split("-"c)(0)) > veta.Length \ 2, 10)
+                               Assert.True(CInt(pasy.Last().Split("-"c)(0)) > veta.Length \ 2, String.Join(" ", pasy))
                            End Sub)
     End Sub
 
