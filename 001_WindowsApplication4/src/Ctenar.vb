@@ -133,6 +133,8 @@ Public Class Ctenar
     ''' + 1500 = 4700 ms), or a page turn 2000 ms later still.
     ''' </summary>
     Public Sub cti()
+        ' A new reading is not stopped, even when Stop found no sentence to restore below.
+        stopCteniVety = False
         RaiseEvent CteVetu()
         ' A Find that selects text is what scrolls both boxes, so this runs before any colouring.
         najdiVety(m_veta)
@@ -180,8 +182,8 @@ Public Class Ctenar
             Else
                 ' Without a sound length the reader still moves on after a fixed 2000 ms.
                 m_timerMain.Interval = 2000
-                m_timerMain.Start()
                 MessageBox.Show("Chybi zvuk")
+                m_timerMain.Start()
             End If
         Else
             ' After the last repetition of the page's last sentence the main timer stops and the
@@ -194,7 +196,7 @@ Public Class Ctenar
 
     Public Sub stopCteni()
         ' Any main-timer tick still pending sees this flag and stops instead of playing. The flag
-        ' is cleared again only inside the restore block below.
+        ' is cleared again inside the restore block below, or by the next cti.
         stopCteniVety = True
         Me.Prehravac.StopPrehravani()
         m_timerPodtrzeni.Stop()
@@ -283,7 +285,10 @@ Public Class Ctenar
                 Else
                     ' Here a missing sound waits 3000 ms, not the 2000 ms used in cti.
                     m_timerMain.Interval = 3000
+                    ' The timer waits while the message is open, so no tick runs under it.
+                    m_timerMain.Stop()
                     MessageBox.Show("Chybi zvuk")
+                    m_timerMain.Start()
                 End If
             Else
 
@@ -457,6 +462,8 @@ Public Class Ctenar
                 Case 1 To 3
                     pom3 = 0
                     pom2 = 0
+                    ' A band cut off in its first ticks leaves pom1 behind; a new band starts at 0.
+                    If oznacPismeno = 1 Then pom1 = 0
                     pom1 += 1
                     oznacVeta.zacatekAng += 1
                     m_platnoAng.Select(oznacVeta.zacatekAng - pom1, pom1)

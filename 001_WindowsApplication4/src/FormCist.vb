@@ -409,20 +409,22 @@ Public Class FormCist
         Try
             ' A missing config.xml, or a value outside the slider range 1..10, throws. The catch
             ' only shows the message, and loading of the form continues.
-            Dim reader As System.Xml.XmlTextReader = New Xml.XmlTextReader(Base.AppPath & "config.xml")
-            ' No external resources such as a DTD or entities are fetched while reading the file.
-            reader.XmlResolver = Nothing
-            'Nastavení mezery pří čtení
-            While reader.Read()
-                Select Case reader.Name
-                    Case "mezera"
-                        reader.MoveToAttribute("hodnota")
-                        Me.TrackBarPauza.Value = reader.Value
-                        ' Closing after the first "mezera" element makes the next Read return
-                        ' False, which ends the loop.
-                        reader.Close()
-                End Select
-            End While
+            ' Using closes the file also when the value throws or no "mezera" element is found.
+            Using reader As System.Xml.XmlTextReader = New Xml.XmlTextReader(Base.AppPath & "config.xml")
+                ' No external resources such as a DTD or entities are fetched while reading the file.
+                reader.XmlResolver = Nothing
+                'Nastavení mezery pří čtení
+                While reader.Read()
+                    Select Case reader.Name
+                        Case "mezera"
+                            reader.MoveToAttribute("hodnota")
+                            Me.TrackBarPauza.Value = reader.Value
+                            ' Closing after the first "mezera" element makes the next Read return
+                            ' False, which ends the loop.
+                            reader.Close()
+                    End Select
+                End While
+            End Using
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         End Try

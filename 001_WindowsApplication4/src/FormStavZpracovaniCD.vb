@@ -305,9 +305,11 @@ Public Class FormStavZpracovaniCD
             VypalujStav.ukoncitLekci = False
         Else
             StavZpracovani.Maximum = CType(e.UserState, VypalState).pocetZvuku
-            ' ProgressBar throws if Value exceeds Maximum, so the value is clamped.
-            If StavZpracovani.Maximum >= CType(e.UserState, VypalState).aktulaniZvuk Then
-                StavZpracovani.Value = CType(e.UserState, VypalState).aktulaniZvuk
+            ' ProgressBar throws if Value exceeds Maximum, so the value is clamped. It is read once,
+            ' since the worker may change it between the check and the assignment.
+            Dim aktualniZvuk As Integer = CType(e.UserState, VypalState).aktulaniZvuk
+            If StavZpracovani.Maximum >= aktualniZvuk Then
+                StavZpracovani.Value = aktualniZvuk
             Else
                 StavZpracovani.Value = StavZpracovani.Maximum
             End If
@@ -326,6 +328,8 @@ Public Class FormStavZpracovaniCD
         If Not (e.Error Is Nothing) Then
             Me.Close()
             MessageBox.Show(e.Error.Message)
+            ' The run failed and the form is closed, so no MP3 conversion follows.
+            Exit Sub
         ElseIf e.Cancelled Then
         End If
         ' RunWorkerCompleted runs on the UI thread, so the MP3 worker is started from there only
@@ -373,9 +377,10 @@ Public Class FormStavZpracovaniCD
             LabelLekce.Text = VypalujStav.aktualniLekce & "/" & VypalujStav.pocetLekci
             ' For example, "(42%)" becomes "42%" and "( 5%)" becomes " 5%". CInt accepts the
             ' leading space. A line where "%)" sits under index 3, or text that CInt cannot parse,
-            ' throws and is caught below.
-            If Not (IsNothing(VypalujStav.stavPrevoduMp3)) AndAlso VypalujStav.stavPrevoduMp3.IndexOf("%)") <> -1 Then
-                LabelStav.Text = VypalujStav.stavPrevoduMp3.Substring(VypalujStav.stavPrevoduMp3.IndexOf("%)") - 3, 4).Trim("("c)
+            ' throws and is caught below. The line is read once, since the worker may overwrite it.
+            Dim stavPrevodu As String = VypalujStav.stavPrevoduMp3
+            If Not (IsNothing(stavPrevodu)) AndAlso stavPrevodu.IndexOf("%)") <> -1 Then
+                LabelStav.Text = stavPrevodu.Substring(stavPrevodu.IndexOf("%)") - 3, 4).Trim("("c)
                 If StavZpracovani.Maximum >= CInt(LabelStav.Text.Substring(0, LabelStav.Text.Length - 1)) Then
                     StavZpracovani.Value = CInt(LabelStav.Text.Substring(0, LabelStav.Text.Length - 1))
                 Else

@@ -215,7 +215,8 @@ Public Class FormUvod
 
         Dim path As String
         Dim id As Integer = 10
-        path = " -i  " & id & " " & Base.AppPath & "\help.hlp"
+        ' Quoted as in FormCist, so that an application path with spaces stays one argument.
+        path = " -i  " & id & " " & Chr(34) & Base.AppPath & "\help.hlp" & Chr(34)
         Dim helpProcess As New Process
         Call Process.Start("winhlp32.exe", path)
     End Sub

@@ -233,18 +233,19 @@ Public Class KnihaData
         vysledek.NazevKnihyCes = m_dsKnihy.Tables("knihy").Rows(0)("nazev_ces")
         defaultView = New DataView(m_dsKniha.Tables("kniha"))
         defaultView.RowFilter = "zalozka = 'true'"
-        ' When no row carries the bookmark, drv still holds the last row of the page loop, so
-        ' IdZalozky comes from that row.
+        ' IdZalozky is set only when a row carries the bookmark; otherwise it keeps its default.
         If defaultView.Count <> 0 Then
             drv = defaultView(0)
         End If
-        ' helpView is assigned only when some page had both .rtf files; if none did, this line
-        ' throws. Refiltering it by book and taking row 0 makes the first sentence of m_idKniha
-        ' decide the current page.
-        helpView.RowFilter = "cisloknihy = '" + m_idKniha + "'"
-        Dim drvtmp2 As DataRowView = helpView(0)
-        vysledek.AktualniStranaCislo = drvtmp2("stranka")
-        vysledek.IdZalozky = drv.Item("idvety")
+        ' A view of its own, so that it is there even when no page had both .rtf files. The first
+        ' sentence of m_idKniha decides the current page; without m_idKniha the book stays at its
+        ' first page.
+        helpView = New DataView(m_dsKniha.Tables("kniha"), "cisloknihy = '" + m_idKniha + "'", "id asc", DataViewRowState.CurrentRows)
+        If helpView.Count <> 0 Then
+            Dim drvtmp2 As DataRowView = helpView(0)
+            vysledek.AktualniStranaCislo = drvtmp2("stranka")
+        End If
+        If defaultView.Count <> 0 Then vysledek.IdZalozky = drv.Item("idvety")
         Return vysledek
     End Function
 
@@ -270,7 +271,7 @@ Public Class KnihaData
 
     ''' <summary>
     ''' Sets Base.AppPath as a side effect. Application.Exit returns to this method, so the steps
-    ''' after a failed check still run.
+    ''' after a failed unlock still run; a missing archive ends the method.
     ''' </summary>
     Public Shared Sub getUnzipFile()
         Dim zip As New ChilkatZip2
@@ -294,6 +295,7 @@ Public Class KnihaData
             System.Windows.Forms.MessageBox.Show("Texty pro čtení nejsou dostupné. Je nutné přeinstalovat program", _
             "www.rennelor.cz", System.Windows.Forms.MessageBoxButtons.OK)
             System.Windows.Forms.Application.Exit()
+            Exit Sub
         End If
 
         ' The folder is deleted and recreated on every call, so files extracted earlier are
@@ -315,8 +317,8 @@ Public Class KnihaData
     End Sub
 
     ''' <summary>
-    ''' Clears every flagged bookmark, then flags idVety. Only the database changes; zalozka values
-    ''' in m_dsKniha stay as loaded until a new KnihaData fills them again.
+    ''' Clears every flagged bookmark, then flags idVety, in the database and in m_dsKniha, so that
+    ''' the next call clears this one.
     ''' </summary>
     Public Function aktualizaceZalozky(ByVal idVety As String)
         Dim strw As String = ""
@@ -352,6 +354,9 @@ Public Class KnihaData
             ' Nothing is sent as an empty string, never as a null parameter.
             command.Parameters.AddWithValue("?", If(idVety, ""))
             command.ExecuteNonQuery()
+            For Each radek As DataRow In m_dsKniha.Tables("kniha").Rows
+                radek("zalozka") = (radek("idvety") = idVety)
+            Next
             m_connection.Close()
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Information)
@@ -388,8 +393,8 @@ Public Class KnihaData
         newDataView.RowFilter = "cisloknihy ='" + idknihynaza + "'"
         newDataView.Sort = "stranka desc"
         drv = newDataView(0)
-        ' IdZalozky receives the book number here, not a sentence id.
-        vysledek.IdZalozky = idknihynaza
+        ' IdZalozky receives the bookmarked sentence's id, as in getKnihu.
+        vysledek.IdZalozky = m_dsKniha.Tables("kniha").Select("zalozka = true")(0)("idvety")
         newDataView.Sort = "id asc"
         newDataView.RowFilter = ""
         ' Only this last Sort and the cleared filter take effect, so the loop below walks every
@@ -421,11 +426,11 @@ Public Class KnihaData
                 zalozkastranka = i + 1
             End If
             If drv("stranka") <> stara Then
-                starakapitola = starakapitola + 1
                 stara = drv("stranka")
 
                 If System.IO.File.Exists(Base.KnihaPath & drv("cisloknihy") & drv("stranka") & ".rtf") And _
                     (System.IO.File.Exists(Base.KnihaPath & drv("cisloknihy") & drv("stranka") & "c.rtf")) Then
+                    starakapitola = starakapitola + 1
                     newDataView3 = New DataView(m_dsKniha.Tables("kniha"))
                     newDataView3.RowFilter = "stranka='" & drv("stranka") & "'"
                     newDataView3.Sort = "id asc"
@@ -440,10 +445,9 @@ Public Class KnihaData
                     For j As Integer = 0 To newDataView3.Count - 1
                         drv = newDataView3(j)
                         If drv.Item("zalozka") = True Then
-                            ' starakapitola counts each distinct page reached, including pages
-                            ' skipped for missing files. This is therefore the 1-based ordinal of
-                            ' the bookmarked page (the third page reached gives 3), not its
-                            ' stranka value as in getKnihu.
+                            ' starakapitola counts the pages added, not those skipped for missing
+                            ' files. This is therefore the bookmarked page's index in the book (the
+                            ' third page added gives 3), not its stranka value as in getKnihu.
                             vysledek.AktualniStranaCislo = starakapitola
                             idvety = drv.Item("idvety")
                         End If

@@ -174,9 +174,9 @@ Public Class Stranky
     ''' </summary>
     ''' <remarks>V pripade že vety zacinaji vetou == 0 tak pak se pouzije metoda setPrvniVety(),jinak se pouzije getDalsiVety()</remarks>
     Public Function setPrvniVetu()
-        ' Resets only the id, not m_poradiAktualniVety, so getDalsiVetu still advances from the
-        ' previous ordinal.
+        ' Resets the id and the ordinal, so getDalsiVetu goes on from the first sentence.
         Me.m_aktualniVeta = prevodDoFormatu(m_idPrvniVety)
+        Me.m_poradiAktualniVety = m_poradiPrvniVety
     End Function
 
     ''' <summary>

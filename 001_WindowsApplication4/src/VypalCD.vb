@@ -108,13 +108,14 @@ Public Class VypalCD
 
         If IO.File.Exists(soubor) Then
 
-            ' When the file exists, m_cilovySoubor keeps its previous value. No return value is
-            ' assigned, so the result is always False.
+            ' When the file exists, m_cilovySoubor keeps its previous value and the result is
+            ' False.
             MsgBox("V tomto adresáři se již nachízí soubor: " + soubor + ". To neni přípustné. Proto soubor nebude vytvořen.", MsgBoxStyle.Critical, "www.rennelor.cz")
 
         Else
 
             m_cilovySoubor = soubor
+            Return True
 
         End If
 
@@ -186,6 +187,8 @@ Public Class VypalCD
                 zretezitSoubory(disk + ":\smazfdsl\" + adr + "\" & table.Rows(a).Item(0) & ".wav", disk + ":\smazfdsl\" + CStr(temp) + ".wav")
                 VlozMezeraMeziSlovicky(temp)
             Next
+            ' The pause between pairs follows the row's last repetition.
+            VlozMezeraMeziDvojiciSlovicek(temp)
             ' Progress runs to twice the row count. The first half covers this loop and the second
             ' half covers the merge below.
             RaiseEvent eventAktualniZvuk(a + 1, (table.Rows.Count * 2))
@@ -193,13 +196,17 @@ Public Class VypalCD
         Next
 
 
-        ' Only these three characters are replaced, and the page number is appended after them.
+        ' Characters that a file name cannot hold are replaced, and the page number is appended
+        ' after them.
         nazevSouboru = table.TableName
-        ' Nazev nesmi obsahovat otaznik a lomitka, kazde takove misto se nahradi mezerou.
+        ' Nazev nesmi obsahovat otaznik, lomitka ani :*"<>|, kazde takove misto se nahradi mezerou.
 
         nazevSouboru = nazevSouboru.Replace("?", " ")
         nazevSouboru = nazevSouboru.Replace("/", " ")
         nazevSouboru = nazevSouboru.Replace("\", " ")
+        For Each znak As Char In ":*""<>|"
+            nazevSouboru = nazevSouboru.Replace(znak, " ")
+        Next
         nazevSouboru = nazevSouboru + "_" + stranka
 
         If formatSouboruMP3 Then

@@ -249,6 +249,8 @@ Public Class PrintComponent
             ' Handle exception.
             MsgBox(generatedExceptionName.Message, vbInformation)
             ApWord.Quit()
+            ' Word has quit; the Quit below is for the path without an error.
+            Exit Sub
         End Try
 
         ApWord.Quit()
@@ -535,6 +537,8 @@ Public Class PrintComponent
             ' Handle exception.
             MsgBox(generatedExceptionName.Message, vbInformation)
             ApWord.Quit()
+            ' Word has quit; the Quit below is for the path without an error.
+            Exit Sub
         End Try
 
         ApWord.Quit()

@@ -55,7 +55,7 @@ Public Class TableWords
             ' connection.
             m_dataAdapter.Fill(m_dataSet, DataBaseName) 'Otevreni databaze
             ' All names are stored only after Fill succeeds. On any failure the message box is
-            ' shown and the object is still created with these fields unset.
+            ' shown and the exception goes on to the caller, so no object is created.
             m_dataBaseName = DataBaseName
             m_nameAngColumnSQL = NameAngColumnSQL
             m_nameCesColumnSQl = NameCesColumnSQL
@@ -67,8 +67,10 @@ Public Class TableWords
             m_nameCesCommentarDB = Nothing
         Catch ex As OleDbException 'Osetreni chyby
             MsgBox("Chyba pri otevreni databaze:" & Chr(13) & Chr(10) & ex.Message, MsgBoxStyle.Critical)
+            Throw
         Catch ex As Exception 'Jine chyby
             MsgBox(ex.Message, MsgBoxStyle.Critical)
+            Throw
         Finally
             m_connection.Close()
         End Try
@@ -103,8 +105,10 @@ Public Class TableWords
             m_nameCesCommentarDB = NameCesCommentarDB
         Catch ex As OleDbException 'Osetreni chyby
             MsgBox("Chyba pri otevreni databaze:" & Chr(13) & Chr(10) & ex.Message, MsgBoxStyle.Critical)
+            Throw
         Catch ex As Exception 'Jine chyby
             MsgBox(ex.Message, MsgBoxStyle.Critical)
+            Throw
         Finally
             m_connection.Close()
         End Try
@@ -145,8 +149,10 @@ Public Class TableWords
 
         Catch ex As OleDbException 'Osetreni chyby
             MsgBox("Chyba pri otevreni databaze:" & Chr(13) & Chr(10) & ex.Message, MsgBoxStyle.Critical)
+            Throw
         Catch ex As Exception 'Jine chyby
             MsgBox(ex.Message, MsgBoxStyle.Critical)
+            Throw
         Finally
             m_connection.Close()
         End Try
@@ -159,7 +165,7 @@ Public Class TableWords
         ' nothing instead of calling Close on Nothing.
         Static notDisposedYet As Boolean = True
         If notDisposedYet Then
-            m_connection.Close()
+            If Not IsNothing(m_connection) Then m_connection.Close()
             m_connection = Nothing
             GC.SuppressFinalize(Me)
             notDisposedYet = False
@@ -172,9 +178,8 @@ Public Class TableWords
         Dim rowNewTable As DataRow
         Dim i As Integer
 
-        ' Zero or a negative count means every loaded row. A count above the loaded row count
-        ' makes Rows(i) throw once i passes the last row.
-        If CountRecord <= 0 Then CountRecord = m_dataSet.Tables(m_dataBaseName).Rows.Count
+        ' Zero or a negative count means every loaded row, and so does a count above it.
+        If CountRecord <= 0 Or CountRecord > m_dataSet.Tables(m_dataBaseName).Rows.Count Then CountRecord = m_dataSet.Tables(m_dataBaseName).Rows.Count
 
         For i = 0 To CountRecord - 1
             rowNewTable = resultTable.NewRow
@@ -221,7 +226,7 @@ Public Class TableWords
         Dim rowNewTable As DataRow
         Dim i As Integer
 
-        If CountRecord <= 0 Then CountRecord = m_dataSet.Tables(m_dataBaseName).Rows.Count
+        If CountRecord <= 0 Or CountRecord > m_dataSet.Tables(m_dataBaseName).Rows.Count Then CountRecord = m_dataSet.Tables(m_dataBaseName).Rows.Count
 
         For i = 0 To CountRecord - 1
             rowNewTable = resultTable.NewRow

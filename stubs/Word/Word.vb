@@ -44,7 +44,12 @@ Namespace Global.Word
             Return Centimeters * 72 / 2.54F
         End Function
 
+        Private m_quit As Boolean
+
+        ' Word is gone once it has quit: a second call through its proxy fails, as COM's does.
         Public Sub Quit()
+            If m_quit Then Throw New System.Runtime.InteropServices.COMException("The object invoked has disconnected from its clients.", &H80010108)
+            m_quit = True
         End Sub
     End Class
 

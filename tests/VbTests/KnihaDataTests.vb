@@ -52,6 +52,9 @@ Public Class KnihaDataTests
             Dim stranka As Stranky = kniha.vratAktualniStranku()
             Assert.Equal(CInt(kapitola(1)), stranka.CisloStranky)
             Assert.Equal(kapitola(2), Vety(stranka))
+            ' Repeating the page goes on from its first sentence.
+            stranka.setPrvniVetu()
+            Assert.Equal(kapitola(2).Split(" "c)(1), CType(stranka.getDalsiVetu(), Veta).IdVety)
             Assert.Contains(kapitola(3), CStr(stranka.StrankaAng))
         Next
     End Sub
@@ -65,6 +68,25 @@ Public Class KnihaDataTests
         Assert.Equal(4, kniha.PocetStran)
         Assert.Equal(2, kniha.AktualniStranaCislo)
         Assert.Equal("0006", CType(kniha.vratAktualniStranku(), Stranky).AktualniVetaID)
+        ' One KnihaData moving the bookmark twice leaves one bookmark as well.
+        Dim data As New KnihaData(Base.conStr)
+        data.aktualizaceZalozky("0013")
+        data.aktualizaceZalozky("0001")
+        Assert.Equal({"0001"}, New KnihaData(Base.conStr).getDsKniha().Tables("kniha").Select("zalozka = true").Select(Function(r) CStr(r("idvety"))))
+    End Sub
+
+    <Fact>
+    Public Sub GetKnihuWithoutAChapterOrWithoutTheTextsStillGivesTheBook()
+        KopieKnihy()
+        ' Without a chapter the book opens at its first page.
+        Dim kniha As Kniha = New KnihaData(Base.conStr).getKnihu()
+        Assert.Equal(4, kniha.PocetStran)
+        Assert.Equal(1, kniha.AktualniStranaCislo)
+        ' Without the unpacked texts each page is reported missing and none is added.
+        Directory.Delete(Base.KnihaPath, True)
+        Dim zpravy As List(Of String) = CloseMessageBoxes(Sub() kniha = New KnihaData(Base.conStr, "002").getKnihu())
+        Assert.Equal(4, zpravy.Count)
+        Assert.Equal(0, kniha.PocetStran)
     End Sub
 
     <Fact>

@@ -60,6 +60,7 @@ Public Class LessonFilesTests
         Otevri(cil, 0, 2)
         Prvek(Of NumericUpDown)(cd, "NumericUpDownAng").Value = 2
         Prvek(Of NumericUpDown)(cd, "NumericUpDownMeziSlovicky").Value = 1.5D
+        Prvek(Of NumericUpDown)(cd, "NumericUpDownMeziDvojici").Value = 3D
 
         Assert.Empty(Vytvor())
 
@@ -71,8 +72,9 @@ Public Class LessonFilesTests
             For Each id As String In vety(stranka)
                 Dim veta As String = Path.Combine(cil, id & ".wav")
                 Assert.Equal(1, Dekoduj(Path.Combine(Vystup, "lekce", kniha, id & ".tbr"), veta))
-                ' Every sentence twice, each time followed by the 1.5 s pause.
-                delka += 2 * (Data(veta) + Data("mez/pauza15.wav"))
+                ' Every sentence twice, each time followed by the 1.5 s pause, then the 3 s pause
+                ' between pairs.
+                delka += 2 * (Data(veta) + Data("mez/pauza15.wav")) + Data("mez/pauza3.wav")
                 File.Delete(veta)
             Next
             Assert.Equal(delka, Data(Path.Combine(cil, soubor & ".wav")))
@@ -90,6 +92,23 @@ Public Class LessonFilesTests
         Assert.Empty(Vytvor())
 
         Assert.Equal({"001-První kapitola_1.mp3", "001-První kapitola_2.mp3"}, Directory.GetFiles(cil).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f))
+    End Sub
+
+    ' A lesson that fails (page 9 is not in the book) ends the run with its message; no MP3 follows.
+    <Fact>
+    Public Sub FailedLessonEndsTheRunWithItsMessageAndNoMp3()
+        Dim cil As String = NovaSlozka()
+        Otevri(cil)
+        Dim data As New KnihaData(Base.conStr)
+        Dim stav As New FormStavZpracovaniCD(cil, True, New ArrayList From {"1", "9"}, data.getDsKniha, data.getdsKnihy, DruhVypalovani.AngCes, 1, 1, 1, 2)
+        Dim zpravy As List(Of String) = CloseMessageBoxes(Sub()
+                                                               stav.Show()
+                                                               stav.vypaluj()
+                                                               Assert.True(WaitFor(Function() stav.IsDisposed, 60))
+                                                               WaitFor(Function() Directory.GetFiles(cil).Length > 0, 5)
+                                                           End Sub)
+        Assert.Single(zpravy)
+        Assert.Empty(Directory.GetFiles(cil))
     End Sub
 
     <Fact>

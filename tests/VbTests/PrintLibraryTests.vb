@@ -23,6 +23,8 @@ Public Class PrintLibraryTests
         Assert.Equal("Ang Ces", Sloupce(slova))
         Assert.Equal(13, slova.Rows.Count)
         Assert.Equal("Tom has a small dog.|Tom má malého psa.", Radek(slova, 0))
+        ' More records asked for than the query gives: all of them.
+        Assert.Equal(13, pc.getTable(ConStr, Sql, "kniha", "angveta", "cesveta", "Ang", "Ces", True, CountRecord:=20).Rows.Count)
 
         ' idvety lands under AngKom and stranka under CesKom, though TableWords takes the SQL names Czech first.
         slova = pc.getTable(ConStr, Sql, "kniha", "angveta", "cesveta", "idvety", "stranka",
@@ -31,19 +33,21 @@ Public Class PrintLibraryTests
         Assert.Equal("The dog is brown.|Pes je hnědý.|0002|1", Radek(slova, 1))
 
         slova = pc.getTable(ConStr, Sql, "kniha", "angveta", "cesveta", "idvety", "stranka", "id", "nazev_ces",
-                            "Ang", "Ces", "AngKom", "CesKom", "IdLekce", "Lekce", True, True)
+                            "Ang", "Ces", "AngKom", "CesKom", "IdLekce", "Lekce", True, True, CountRecord:=20)
         Assert.Equal("Ang Ces IdLekce Lekce AngKom CesKom", Sloupce(slova))
         Assert.Equal(13, slova.Rows.Count)
         Assert.Equal("His mother makes a cake.|Jeho matka peče dort.|11|Druhá kapitola|0011|4", Radek(slova, 10))
     End Sub
 
     <Fact>
-    Public Sub RefusedQueryShowsDatabaseMessage()
+    Public Sub RefusedQueryShowsDatabaseMessageAndGetTableFailsWithIt()
+        Dim chyba As Exception = Nothing
         Dim texty As List(Of String) = CloseMessageBoxes(
-            Sub() Record.Exception(Function() New PrintComponent().getTable(ConStr, "SELECT * FROM chybi", "kniha",
-                                                                            "angveta", "cesveta", "Ang", "Ces", True)))
+            Sub() chyba = Record.Exception(Function() New PrintComponent().getTable(ConStr, "SELECT * FROM chybi", "kniha",
+                                                                                    "angveta", "cesveta", "Ang", "Ces", True)))
         Assert.StartsWith("Chyba pri otevreni databaze:" & vbCrLf, texty.Single())
         Assert.Contains("chybi", texty.Single())
+        Assert.Contains("chybi", chyba.Message)
     End Sub
 
     ' The table given to Print: English words under "Ang", Czech under "Ces".
@@ -85,10 +89,12 @@ Public Class PrintLibraryTests
         Assert.StartsWith(rozvrzeni, soubor)
     End Sub
 
-    <Fact>
-    Public Sub WordWithoutTranslationShowsErrorAndSavesNothing()
+    <Theory>
+    <InlineData(TypeOfPrint.A4)>
+    <InlineData(CType(7, TypeOfPrint))>
+    Public Sub WordWithoutTranslationShowsErrorAndSavesNothing(ByVal typ As TypeOfPrint)
         Dim soubor As String = Nothing
-        Dim texty As List(Of String) = Tisk(Slova("one", "jedna", "two", DBNull.Value), TypeOfPrint.A4, soubor)
+        Dim texty As List(Of String) = Tisk(Slova("one", "jedna", "two", DBNull.Value), typ, soubor)
         Assert.Contains("DBNull", texty.Single())
         Assert.Null(soubor)
     End Sub

@@ -229,7 +229,10 @@ Public Class ReaderTests
         Dim s As String = Slozka()
         Dim form As FormCist = Cist("001")
         Dim uvod As FormUvod = Application.OpenForms.OfType(Of FormUvod)().Single()
-        ' AppPath as the program sets it (KnihaData.getUnzipFile), ending in "\".
+        ' Installed in a folder whose name has a space; AppPath as the program sets it
+        ' (KnihaData.getUnzipFile), ending in "\".
+        Directory.Move(s, s & " x")
+        s &= " x"
         Base.AppPath = s & "\"
         Klikni(uvod, "ButtonHelp")
         Assert.Equal("winhlp32.exe: help file " & s & "/help.hlp, topic 10", Ukazal("winhlp32.exe"))

@@ -132,8 +132,10 @@ Public Class ReadingTests
     <Fact>
     Public Sub StopStopsAtOnceAndPlayGoesOnFromThePageShown()
         NaFormulari("001", Sub(form)
+                               ' A Stop before any reading must not stop the reading that follows.
+                               Klikni(form, "ButtonStop")
                                Klikni(form, "ButtonPlay")
-                               Sleduj(Function() Zvyraznena(form), Function(h) h.Contains("0005"), 30)
+                               Assert.Contains("0005", Sleduj(Function() Zvyraznena(form), Function(h) h.Contains("0005"), 30))
                                Klikni(form, "ButtonStop")
                                Assert.False(Cte(form))
                                Assert.Empty(Sleduj(Function() Zvyraznena(form), Function(h) False, 4))
