@@ -236,6 +236,7 @@ Public Class KnihaData
         ' IdZalozky is set only when a row carries the bookmark; otherwise it keeps its default.
         If defaultView.Count <> 0 Then
             drv = defaultView(0)
+            vysledek.IdZalozky = drv.Item("idvety")
         End If
         ' A view of its own, so that it is there even when no page had both .rtf files. The first
         ' sentence of m_idKniha decides the current page; without m_idKniha the book stays at its
@@ -245,7 +246,6 @@ Public Class KnihaData
             Dim drvtmp2 As DataRowView = helpView(0)
             vysledek.AktualniStranaCislo = drvtmp2("stranka")
         End If
-        If defaultView.Count <> 0 Then vysledek.IdZalozky = drv.Item("idvety")
         Return vysledek
     End Function
 
@@ -386,6 +386,8 @@ Public Class KnihaData
         drv = newDataView(0)
         idknihynaza = drv.Item("cisloknihy")
         Dim vysledek As New Kniha(idknihynaza)
+        ' IdZalozky receives the bookmarked sentence's id, as in getKnihu.
+        vysledek.IdZalozky = drv.Item("idvety")
         newDataView.RowFilter = ""
         newDataView.Sort = "stranka desc"
         drv = newDataView(0)
@@ -393,8 +395,6 @@ Public Class KnihaData
         newDataView.RowFilter = "cisloknihy ='" + idknihynaza + "'"
         newDataView.Sort = "stranka desc"
         drv = newDataView(0)
-        ' IdZalozky receives the bookmarked sentence's id, as in getKnihu.
-        vysledek.IdZalozky = m_dsKniha.Tables("kniha").Select("zalozka = true")(0)("idvety")
         newDataView.Sort = "id asc"
         newDataView.RowFilter = ""
         ' Only this last Sort and the cleared filter take effect, so the loop below walks every

@@ -291,18 +291,7 @@ Public Class PrintComponent
             Dim i, j As Integer
             'j = 1 přední strana, j = 2 zadní strana
             For j = 1 To 2
-                If j = 2 Then
-                    'Zadní strana začíná novou stránkou (vbFormFeed je v textu zalomení stránky)
-                    myParagraph = doc.Paragraphs.Count - 1
-                    myRange = doc.Paragraphs(myParagraph).Range
-                    myRange.InsertBefore(vbFormFeed & "Kartičky - zadní strana")
-                    myRange.Font.Name = "Verdana"
-                    myRange.Font.Size = 16
-                    rngDoc.InsertParagraphAfter()
-                    rngDoc.InsertParagraphAfter()
-                    rngDoc.InsertParagraphAfter()
-                    rngDoc.InsertParagraphAfter()
-                End If
+                If j = 2 Then NovaStrana(doc, rngDoc, "Kartičky - zadní strana")
                 myParagraph = doc.Paragraphs.Count - 3
                 myRange = doc.Paragraphs(myParagraph).Range
                 doc.Tables.Add(myRange, (table.Rows.Count + CardsInRow - 1) \ CardsInRow, CardsInRow)
@@ -310,14 +299,7 @@ Public Class PrintComponent
                 tab = doc.Tables(j)
                 tab.Range.Font.Size = 14
                 'Ohraničení kartiček (čáry pro stříhání)
-                tab.Borders.InsideLineStyle = Word.WdLineStyle.wdLineStyleSingle
-                tab.Borders.InsideLineWidth = Word.WdLineWidth.wdLineWidth050pt
-                tab.Borders.InsideColorIndex = Word.WdColorIndex.wdBlack
-                tab.Borders.OutsideLineStyle = Word.WdLineStyle.wdLineStyleSingle
-                tab.Borders.OutsideLineWidth = Word.WdLineWidth.wdLineWidth050pt
-                tab.Borders.OutsideColorIndex = Word.WdColorIndex.wdBlack
-                tab.TopPadding = ApWord.CentimetersToPoints(1.5)
-                tab.BottomPadding = ApWord.CentimetersToPoints(1.5)
+                Ohranic(ApWord, tab, 1.5)
 
                 For i = 0 To table.Rows.Count - 1
                     If j = 1 Then
@@ -373,17 +355,7 @@ Public Class PrintComponent
             Dim i, j As Integer
             'j = 1 otázky (číslo, slovo, místo pro odpověď), j = 2 řešení (číslo, překlad)
             For j = 1 To 2
-                If j = 2 Then
-                    myParagraph = doc.Paragraphs.Count - 1
-                    myRange = doc.Paragraphs(myParagraph).Range
-                    myRange.InsertBefore(vbFormFeed & "Řešení")
-                    myRange.Font.Name = "Verdana"
-                    myRange.Font.Size = 16
-                    rngDoc.InsertParagraphAfter()
-                    rngDoc.InsertParagraphAfter()
-                    rngDoc.InsertParagraphAfter()
-                    rngDoc.InsertParagraphAfter()
-                End If
+                If j = 2 Then NovaStrana(doc, rngDoc, "Řešení")
                 myParagraph = doc.Paragraphs.Count - 3
                 myRange = doc.Paragraphs(myParagraph).Range
                 doc.Tables.Add(myRange, table.Rows.Count, If(j = 1, 3, 2))
@@ -391,14 +363,7 @@ Public Class PrintComponent
                 tab = doc.Tables(j)
                 tab.Range.Font.Size = 12
                 tab.Columns.DistributeWidth()
-                tab.Borders.InsideLineStyle = Word.WdLineStyle.wdLineStyleSingle
-                tab.Borders.InsideLineWidth = Word.WdLineWidth.wdLineWidth050pt
-                tab.Borders.InsideColorIndex = Word.WdColorIndex.wdBlack
-                tab.Borders.OutsideLineStyle = Word.WdLineStyle.wdLineStyleSingle
-                tab.Borders.OutsideLineWidth = Word.WdLineWidth.wdLineWidth050pt
-                tab.Borders.OutsideColorIndex = Word.WdColorIndex.wdBlack
-                tab.TopPadding = ApWord.CentimetersToPoints(0.5)
-                tab.BottomPadding = ApWord.CentimetersToPoints(0.5)
+                Ohranic(ApWord, tab, 0.5)
 
                 For i = 0 To table.Rows.Count - 1
                     tab.Cell(i + 1, 1).Range.Text = (i + 1) & "."
@@ -420,6 +385,36 @@ Public Class PrintComponent
         ApWord.Quit()
     End Sub
 
+
+    ''' <summary>
+    ''' The second part of PrintCards and PrintTest: a heading on a new page (vbFormFeed is the page
+    ''' break in the text) and four empty paragraphs, so that Count - 3 then picks one for its table.
+    ''' </summary>
+    Private Sub NovaStrana(ByVal doc As Word.Document, ByVal rngDoc As Word.Range, ByVal nadpis As String)
+        Dim myRange As Word.Range = doc.Paragraphs(doc.Paragraphs.Count - 1).Range
+        myRange.InsertBefore(vbFormFeed & nadpis)
+        myRange.Font.Name = "Verdana"
+        myRange.Font.Size = 16
+        rngDoc.InsertParagraphAfter()
+        rngDoc.InsertParagraphAfter()
+        rngDoc.InsertParagraphAfter()
+        rngDoc.InsertParagraphAfter()
+    End Sub
+
+    ''' <summary>
+    ''' Single black lines inside and around the table, as in PrintA4, and the padding in cm above
+    ''' and below each cell.
+    ''' </summary>
+    Private Sub Ohranic(ByVal ApWord As Word.Application, ByVal tab As Word.Table, ByVal odsazeni As Single)
+        tab.Borders.InsideLineStyle = Word.WdLineStyle.wdLineStyleSingle
+        tab.Borders.InsideLineWidth = Word.WdLineWidth.wdLineWidth050pt
+        tab.Borders.InsideColorIndex = Word.WdColorIndex.wdBlack
+        tab.Borders.OutsideLineStyle = Word.WdLineStyle.wdLineStyleSingle
+        tab.Borders.OutsideLineWidth = Word.WdLineWidth.wdLineWidth050pt
+        tab.Borders.OutsideColorIndex = Word.WdColorIndex.wdBlack
+        tab.TopPadding = ApWord.CentimetersToPoints(odsazeni)
+        tab.BottomPadding = ApWord.CentimetersToPoints(odsazeni)
+    End Sub
 
     Private Sub PrintDefoult(ByVal tableA4 As DataTable, ByVal SavePath As String)
         Dim ApWord As New Word.Application
