@@ -71,14 +71,12 @@ Public Class PrintComponent
     ''' </summary>
     Public Function getTable(ByVal ConnectionString As String, ByVal SQLString As String, ByVal DataBaseName As String, ByVal NameAngColumnSQL As String, ByVal NameCesColumnSQL As String, ByVal NameAngColumnDB As String, ByVal NameCesColumnDB As String, ByVal Languages_A_C As Boolean, Optional ByVal Commentary As Boolean = False, Optional ByVal Randomly As Boolean = False, Optional ByVal CountRecord As Integer = 0) As DataTable
         m_table = New TableWords(ConnectionString, SQLString, DataBaseName, NameAngColumnSQL, NameCesColumnSQL, NameAngColumnDB, NameCesColumnDB)
-        Dim table_ As DataTable = m_table.getResultTable(Languages_A_C, Commentary, Randomly, CountRecord)
-        Return table_
+        Return m_table.getResultTable(Languages_A_C, Commentary, Randomly, CountRecord)
     End Function
 
     Public Function getTable(ByVal ConnectionString As String, ByVal SQLString As String, ByVal DataBaseName As String, ByVal NameAngColumnSQL As String, ByVal NameCesColumnSQL As String, ByVal NameAngCommentarSQL As String, ByVal NameCesCommentarSQL As String, ByVal NameAngColumnDB As String, ByVal NameCesColumnDB As String, ByVal NameAngCommentarDB As String, ByVal NameCesCommentarDB As String, ByVal Languages_A_C As Boolean, Optional ByVal Commentary As Boolean = False, Optional ByVal Randomly As Boolean = False, Optional ByVal CountRecord As Integer = 0) As DataTable
         m_table = New TableWords(ConnectionString, SQLString, DataBaseName, NameAngColumnSQL, NameCesColumnSQL, NameCesCommentarSQL, NameAngCommentarSQL, NameAngColumnDB, NameCesColumnDB, NameAngCommentarDB, NameCesCommentarDB)
-        Dim table_ As DataTable = m_table.getResultTable(Languages_A_C, Commentary, Randomly, CountRecord)
-        Return table_
+        Return m_table.getResultTable(Languages_A_C, Commentary, Randomly, CountRecord)
     End Function
 
     ''' <summary>
@@ -86,15 +84,14 @@ Public Class PrintComponent
     ''' </summary>
     Public Function getTable(ByVal ConnectionString As String, ByVal SQLString As String, ByVal DataBaseName As String, ByVal NameAngColumnSQL As String, ByVal NameCesColumnSQL As String, ByVal NameAngCommentarSQL As String, ByVal NameCesCommentarSQL As String, ByVal NameIdLekceSQL As String, ByVal NameLekceSQL As String, ByVal NameAngColumnDB As String, ByVal NameCesColumnDB As String, ByVal NameAngCommentarDB As String, ByVal NameCesCommentarDB As String, ByVal NameIdLekceDB As String, ByVal NameLekceDB As String, ByVal Languages_A_C As Boolean, Optional ByVal Commentary As Boolean = False, Optional ByVal Randomly As Boolean = False, Optional ByVal CountRecord As Integer = 0) As DataTable
         m_table = New TableWords(ConnectionString, SQLString, DataBaseName, NameAngColumnSQL, NameCesColumnSQL, NameCesCommentarSQL, NameAngCommentarSQL, NameIdLekceSQL, NameLekceSQL, NameAngColumnDB, NameCesColumnDB, NameAngCommentarDB, NameCesCommentarDB, NameIdLekceDB, NameLekceDB)
-        Dim table_ As DataTable = m_table.getResultTableA4(Languages_A_C, Commentary, Randomly, CountRecord)
-        Return table_
+        Return m_table.getResultTableA4(Languages_A_C, Commentary, Randomly, CountRecord)
     End Function
 #End Region
 
 #Region "Method Print"
 
     ''' <summary>
-    ''' Any value not listed falls to PrintDefoult, which builds the same document as PrintA4, so
+    ''' Any value not listed falls to PrintDefault, which builds the same document as PrintA4, so
     ''' layout changes must be made in both.
     ''' </summary>
     Public Sub Print(ByVal Table As DataTable, ByVal SavePath As String, ByVal type As TypeOfPrint)
@@ -107,20 +104,15 @@ Public Class PrintComponent
             Case TypeOfPrint.Test
                 PrintTest(Table, SavePath)
             Case Else
-                PrintDefoult(Table, SavePath)
+                PrintDefault(Table, SavePath)
         End Select
     End Sub
 
     Private Sub PrintA4(ByVal tableA4 As DataTable, ByVal SavePath As String)
         Dim ApWord As New Word.Application
         Dim doc As New Word.Document
-        Dim startoffset As Object
-        Dim endoffset As Object
-        ' Document.Range takes Object arguments through COM interop. Start and end of 0 give an
-        ' empty range at the start of the document.
-        startoffset = 0
-        endoffset = 0
-        Dim rngDoc As Word.Range = doc.Range(startoffset, endoffset)
+        ' Start and end of 0 give an empty range at the start of the document.
+        Dim rngDoc As Word.Range = doc.Range(0, 0)
 
         Try
             ApWord.Caption = "www.rennelor.example"
@@ -169,9 +161,7 @@ Public Class PrintComponent
                 .Range.Font.Color = Word.WdColor.wdColorBlack
             End With
             'Writing n lines into the Table
-            Dim LengthCycleF As Integer
-            LengthCycleF = (tableA4.Rows.Count) - 1
-            For i = 0 To LengthCycleF
+            For i = 0 To tableA4.Rows.Count - 1
 
                 ' Word cells are 1-based and DataRow indices 0-based, hence i + 1. The column
                 ' names come from setNamesColumnsTable, so it must run before Print. A DBNull
@@ -231,23 +221,17 @@ Public Class PrintComponent
             Next
 
             'Sada pro vložení Fieldu Numer stránky
-            Dim FldPage As Object
-            ' Fields.Add takes its field type as an Object argument through COM interop, so the
-            ' enum value is stored in an Object.
-            FldPage = Word.WdFieldType.wdFieldPage
-
             ' The page field is added at the selection in the footer of the active window's
             ' current page, so this must run before SaveAs.
             ApWord.ActiveWindow.ActivePane.View.SeekView = Word.WdSeekView.wdSeekCurrentPageFooter
-            ApWord.Selection.Fields.Add(ApWord.Selection.Range, FldPage)
+            ApWord.Selection.Fields.Add(ApWord.Selection.Range, Word.WdFieldType.wdFieldPage)
 
             doc.SaveAs(SavePath)
             ' This message is shown only after SaveAs returns without an exception.
             MsgBox("Tisk proběhl v pořádku", vbInformation)
 
-        Catch generatedExceptionName As Exception
-            ' Handle exception.
-            MsgBox(generatedExceptionName.Message, vbInformation)
+        Catch ex As Exception
+            MsgBox(ex.Message, vbInformation)
             ApWord.Quit()
             ' Word has quit; the Quit below is for the path without an error.
             Exit Sub
@@ -265,11 +249,7 @@ Public Class PrintComponent
         Const CardsInRow As Integer = 3
         Dim ApWord As New Word.Application
         Dim doc As New Word.Document
-        Dim startoffset As Object
-        Dim endoffset As Object
-        startoffset = 0
-        endoffset = 0
-        Dim rngDoc As Word.Range = doc.Range(startoffset, endoffset)
+        Dim rngDoc As Word.Range = doc.Range(0, 0)
 
         Try
             ApWord.Caption = "www.rennelor.example"
@@ -314,8 +294,8 @@ Public Class PrintComponent
             doc.SaveAs(SavePath)
             MsgBox("Tisk proběhl v pořádku", vbInformation)
 
-        Catch generatedExceptionName As Exception
-            MsgBox(generatedExceptionName.Message, vbInformation)
+        Catch ex As Exception
+            MsgBox(ex.Message, vbInformation)
         End Try
 
         ApWord.Quit()
@@ -329,11 +309,7 @@ Public Class PrintComponent
     Private Sub PrintTest(ByVal table As DataTable, ByVal SavePath As String)
         Dim ApWord As New Word.Application
         Dim doc As New Word.Document
-        Dim startoffset As Object
-        Dim endoffset As Object
-        startoffset = 0
-        endoffset = 0
-        Dim rngDoc As Word.Range = doc.Range(startoffset, endoffset)
+        Dim rngDoc As Word.Range = doc.Range(0, 0)
 
         Try
             ApWord.Caption = "www.rennelor.example"
@@ -378,8 +354,8 @@ Public Class PrintComponent
             doc.SaveAs(SavePath)
             MsgBox("Tisk proběhl v pořádku", vbInformation)
 
-        Catch generatedExceptionName As Exception
-            MsgBox(generatedExceptionName.Message, vbInformation)
+        Catch ex As Exception
+            MsgBox(ex.Message, vbInformation)
         End Try
 
         ApWord.Quit()
@@ -416,14 +392,10 @@ Public Class PrintComponent
         tab.BottomPadding = ApWord.CentimetersToPoints(odsazeni)
     End Sub
 
-    Private Sub PrintDefoult(ByVal tableA4 As DataTable, ByVal SavePath As String)
+    Private Sub PrintDefault(ByVal tableA4 As DataTable, ByVal SavePath As String)
         Dim ApWord As New Word.Application
         Dim doc As New Word.Document
-        Dim startoffset As Object
-        Dim endoffset As Object
-        startoffset = 0
-        endoffset = 0
-        Dim rngDoc As Word.Range = doc.Range(startoffset, endoffset)
+        Dim rngDoc As Word.Range = doc.Range(0, 0)
 
         Try
             ApWord.Caption = "www.rennelor.example"
@@ -469,9 +441,7 @@ Public Class PrintComponent
                 .Range.Font.Color = Word.WdColor.wdColorBlack
             End With
             'Writing n lines into the Table
-            Dim LengthCycleF As Integer
-            LengthCycleF = (tableA4.Rows.Count) - 1
-            For i = 0 To LengthCycleF
+            For i = 0 To tableA4.Rows.Count - 1
 
                 tab.Cell(i + 1, 1).Range.Text = tableA4.Rows.Item(i).Item(m_TableProperties.NameAngColumn)
                 tab.Cell(i + 1, 2).Range.Text = tableA4.Rows.Item(i).Item(m_TableProperties.NameCesColumn)
@@ -519,18 +489,14 @@ Public Class PrintComponent
             Next
 
             'Sada pro vložení Fieldu Numer stránky
-            Dim FldPage As Object
-            FldPage = Word.WdFieldType.wdFieldPage
-
             ApWord.ActiveWindow.ActivePane.View.SeekView = Word.WdSeekView.wdSeekCurrentPageFooter
-            ApWord.Selection.Fields.Add(ApWord.Selection.Range, FldPage)
+            ApWord.Selection.Fields.Add(ApWord.Selection.Range, Word.WdFieldType.wdFieldPage)
 
             doc.SaveAs(SavePath)
             MsgBox("Tisk proběhl v pořádku", vbInformation)
 
-        Catch generatedExceptionName As Exception
-            ' Handle exception.
-            MsgBox(generatedExceptionName.Message, vbInformation)
+        Catch ex As Exception
+            MsgBox(ex.Message, vbInformation)
             ApWord.Quit()
             ' Word has quit; the Quit below is for the path without an error.
             Exit Sub

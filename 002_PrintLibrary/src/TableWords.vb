@@ -9,7 +9,7 @@ Public Class TableWords
     Implements IDisposable
 
     Private m_nameAngColumnSQL As String
-    Private m_nameCesColumnSQl As String
+    Private m_nameCesColumnSQL As String
     Private m_nameAngCommentarSQL As String
     Private m_nameCesCommentarSQL As String
     Private m_IdLekceSQL As String
@@ -58,7 +58,7 @@ Public Class TableWords
             ' shown and the exception goes on to the caller, so no object is created.
             m_dataBaseName = DataBaseName
             m_nameAngColumnSQL = NameAngColumnSQL
-            m_nameCesColumnSQl = NameCesColumnSQL
+            m_nameCesColumnSQL = NameCesColumnSQL
             m_nameAngCommentarSQL = Nothing
             m_nameCesCommentarSQL = Nothing
             m_nameAngColumnDB = NameAngColumnDB
@@ -66,7 +66,7 @@ Public Class TableWords
             m_nameAngCommentarDB = Nothing
             m_nameCesCommentarDB = Nothing
         Catch ex As OleDbException 'Osetreni chyby
-            MsgBox("Chyba pri otevreni databaze:" & Chr(13) & Chr(10) & ex.Message, MsgBoxStyle.Critical)
+            MsgBox("Chyba pri otevreni databaze:" & vbCrLf & ex.Message, MsgBoxStyle.Critical)
             Throw
         Catch ex As Exception 'Jine chyby
             MsgBox(ex.Message, MsgBoxStyle.Critical)
@@ -96,7 +96,7 @@ Public Class TableWords
             m_dataAdapter.Fill(m_dataSet, DataBaseName) 'Otevreni databaze
             m_dataBaseName = DataBaseName
             m_nameAngColumnSQL = NameAngColumnSQL
-            m_nameCesColumnSQl = NameCesColumnSQL
+            m_nameCesColumnSQL = NameCesColumnSQL
             m_nameAngCommentarSQL = NameAngCommentarSQL
             m_nameCesCommentarSQL = NameCesCommentarSQL
             m_nameAngColumnDB = NameAngColumnDB
@@ -104,7 +104,7 @@ Public Class TableWords
             m_nameAngCommentarDB = NameAngCommentarDB
             m_nameCesCommentarDB = NameCesCommentarDB
         Catch ex As OleDbException 'Osetreni chyby
-            MsgBox("Chyba pri otevreni databaze:" & Chr(13) & Chr(10) & ex.Message, MsgBoxStyle.Critical)
+            MsgBox("Chyba pri otevreni databaze:" & vbCrLf & ex.Message, MsgBoxStyle.Critical)
             Throw
         Catch ex As Exception 'Jine chyby
             MsgBox(ex.Message, MsgBoxStyle.Critical)
@@ -135,7 +135,7 @@ Public Class TableWords
             m_dataAdapter.Fill(m_dataSet, DataBaseName) 'Otevreni databaze
             m_dataBaseName = DataBaseName
             m_nameAngColumnSQL = NameAngColumnSQL
-            m_nameCesColumnSQl = NameCesColumnSQL
+            m_nameCesColumnSQL = NameCesColumnSQL
             m_nameAngCommentarSQL = NameAngCommentarSQL
             m_nameCesCommentarSQL = NameCesCommentarSQL
             m_IdLekceSQL = NameIdLekceSQL
@@ -148,7 +148,7 @@ Public Class TableWords
             m_nameLekceDB = NameLekceDB
 
         Catch ex As OleDbException 'Osetreni chyby
-            MsgBox("Chyba pri otevreni databaze:" & Chr(13) & Chr(10) & ex.Message, MsgBoxStyle.Critical)
+            MsgBox("Chyba pri otevreni databaze:" & vbCrLf & ex.Message, MsgBoxStyle.Critical)
             Throw
         Catch ex As Exception 'Jine chyby
             MsgBox(ex.Message, MsgBoxStyle.Critical)
@@ -186,7 +186,7 @@ Public Class TableWords
             ' Names ending SQL are columns of the filled query result, names ending DB are columns
             ' of the output table. Source row i becomes output row i, in query order.
             rowNewTable(m_nameAngColumnDB) = m_dataSet.Tables(m_dataBaseName).Rows(i).Item(m_nameAngColumnSQL)
-            rowNewTable(m_nameCesColumnDB) = m_dataSet.Tables(m_dataBaseName).Rows(i).Item(m_nameCesColumnSQl)
+            rowNewTable(m_nameCesColumnDB) = m_dataSet.Tables(m_dataBaseName).Rows(i).Item(m_nameCesColumnSQL)
             ' The commentary column names are Nothing when the two-column constructor was used, so
             ' Commentary needs one of the longer constructors.
             If Commentary Then
@@ -231,7 +231,7 @@ Public Class TableWords
         For i = 0 To CountRecord - 1
             rowNewTable = resultTable.NewRow
             rowNewTable(m_nameAngColumnDB) = m_dataSet.Tables(m_dataBaseName).Rows(i).Item(m_nameAngColumnSQL)
-            rowNewTable(m_nameCesColumnDB) = m_dataSet.Tables(m_dataBaseName).Rows(i).Item(m_nameCesColumnSQl)
+            rowNewTable(m_nameCesColumnDB) = m_dataSet.Tables(m_dataBaseName).Rows(i).Item(m_nameCesColumnSQL)
             ' Lesson id and name columns are set only by the constructor that takes lesson names.
             rowNewTable(m_IdLekceDB) = m_dataSet.Tables(m_dataBaseName).Rows(i).Item(m_IdLekceSQL)
             rowNewTable(m_nameLekceDB) = m_dataSet.Tables(m_dataBaseName).Rows(i).Item(m_nameLekceSQL)
