@@ -226,7 +226,7 @@ Public Class Ctenar
         podbarviTextZalozka()
         Dim aktualizaceDat As KnihaData
         aktualizaceDat = New KnihaData(Base.conStr)
-        aktualizaceDat.aktualizaceZalozky(veta.IdVety.ToString)
+        aktualizaceDat.aktualizaceZalozky(veta.IdVety)
     End Sub
 
 #Region "Timery"
@@ -365,7 +365,7 @@ Public Class Ctenar
     ''' Clears the previous highlight first, then records the current range so the next call can
     ''' clear it.
     ''' </summary>
-    Private Function podbarviText()
+    Private Sub podbarviText()
         Try
             odbarviText()
             ' Focus moves to the Czech box while the English selection changes. With the default
@@ -381,8 +381,8 @@ Public Class Ctenar
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Information)
         End Try
-    End Function
-    Private Function podbarviTextCervene()
+    End Sub
+    Private Sub podbarviTextCervene()
         Try
             odbarviText()
             m_platnoCes.Focus()
@@ -397,9 +397,9 @@ Public Class Ctenar
 
             MsgBox(ex.Message, MsgBoxStyle.Information)
         End Try
-    End Function
+    End Sub
 
-    Private Function podbarviTextZalozka()
+    Private Sub podbarviTextZalozka()
         Try
             odbarviText()
             m_platnoCes.Focus()
@@ -413,9 +413,9 @@ Public Class Ctenar
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Information)
         End Try
-    End Function
+    End Sub
 
-    Private Function odbarviText()
+    Private Sub odbarviText()
         If Not indexVetStara.zacatekAng = -1 Then
             m_platnoCes.Focus()
             m_platnoAng.Select(indexVetStara.zacatekAng, indexVetStara.konecAng - indexVetStara.zacatekAng)
@@ -425,8 +425,8 @@ Public Class Ctenar
             m_platnoAng.SelectionColor = Color.Black
             m_platnoAng.Focus()
         End If
-    End Function
-    Private Function najdiVety(ByVal veta As Veta)
+    End Sub
+    Private Sub najdiVety(ByVal veta As Veta)
         Try
             ' Find returns the start of the id text, and the English sentence is taken to start 4
             ' characters after it; when the id is missing, Find returns -1 and the start becomes
@@ -443,7 +443,7 @@ Public Class Ctenar
         Catch e As Exception
             MessageBox.Show(e.Message)
         End Try
-    End Function
+    End Sub
 
     ''' <summary>
     ''' Paints a moving colour band through the English sentence, one character per tick.
@@ -451,7 +451,7 @@ Public Class Ctenar
     ''' steady phase, with cursor c, the character at c-10 goes back to black, c-9..c-1 is a fading
     ''' trail, c..c+10 is red (Color.Red equals 255,0,0), and c+11..c+16 fades out.
     ''' </summary>
-    Private Function podtrhnout()
+    Private Sub podtrhnout()
         Dim delkaVety As Int32 = indexVet.konecAng - indexVet.zacatekAng
         Try
 
@@ -680,7 +680,7 @@ Public Class Ctenar
             m_timerPodtrzeni.Stop()
             MsgBox(ex.Message + "  podtrzeni", MsgBoxStyle.Information)
         End Try
-    End Function
+    End Sub
     ''' <summary>
     ''' Gives the milliseconds per character for the underline timer. A margin is taken off the
     ''' sound length, the rest is divided by the character count, and 6 is subtracted. Example: 3000

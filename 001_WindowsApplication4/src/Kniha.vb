@@ -112,13 +112,13 @@ Public Class Kniha
     Public Function vratStranku(ByVal cisloStranky As String)
         Return Me.m_stranky.Item(CInt(cisloStranky))
     End Function
-    Public Function aktualizujStranku(ByVal stranka As Stranky, ByVal poradi As Integer)
+    Public Sub aktualizujStranku(ByVal stranka As Stranky, ByVal poradi As Integer)
         'muze se vymenit element ArrayListu
         Me.m_stranky.RemoveAt(poradi)
         ' Removing then inserting at the same index replaces that page; index 0 would replace the
         ' placeholder.
         Me.m_stranky.Insert(poradi, stranka)
-    End Function
+    End Sub
     'vraci stranku a zmeni aktualni stranky
     'zmena cisla se pak posle jinam
     Public Function vratStrankuRtf(ByVal cislo As Integer)

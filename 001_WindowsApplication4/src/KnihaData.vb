@@ -116,35 +116,35 @@ Public Class KnihaData
         Dim dvKnihy As DataView
         Dim drKniha As DataRowView
         Dim drKnihy As DataRowView
-        Dim jmeno As String
+        Dim cisloKnihy As String
         ' cislo is not reset for each book and starts at "0", so a first row with page "0" is
         ' never added.
         Dim cislo As String = "0"
-        Dim jmeno_knihy As String
-        Dim zalozkatmp As Hashtable = New Hashtable
+        Dim nazevKnihy As String
+        Dim seznam As Hashtable = New Hashtable
         dvKnihy = New DataView(m_dsKnihy.Tables("knihy"))
         dvKnihy.Sort = "cisloknihy asc"
         For i As Integer = 0 To dvKnihy.Table.Rows.Count - 1
             drKnihy = dvKnihy(i)
-            jmeno = drKnihy.Item("cisloknihy").ToString()
-            jmeno_knihy = drKnihy.Item("nazev_ces").ToString()
-            dvKniha.RowFilter = "cisloknihy = '" + jmeno + "'"
+            cisloKnihy = drKnihy.Item("cisloknihy").ToString()
+            nazevKnihy = drKnihy.Item("nazev_ces").ToString()
+            dvKniha.RowFilter = "cisloknihy = '" + cisloKnihy + "'"
             dvKniha.Sort = "stranka asc"
             For j As Integer = 0 To dvKniha.Count - 1
                 drKniha = dvKniha(j)
                 ' Column 7 is read by position, so reordering the columns of the kniha table
                 ' changes which value counts as the page.
-                Dim strank As String = drKniha(7)
-                If cislo <> strank Then
+                Dim stranka As String = drKniha(7)
+                If cislo <> stranka Then
                     ' Hashtable.Add throws on a duplicate key. Only consecutive rows with the same
                     ' page are collapsed, so a page value that appears in two books or out of
                     ' order fails here.
-                    zalozkatmp.Add(strank, jmeno_knihy.ToString)
-                    cislo = strank
+                    seznam.Add(stranka, nazevKnihy)
+                    cislo = stranka
                 End If
             Next
         Next
-        Return zalozkatmp
+        Return seznam
     End Function
 
     Public Function getKnihu() As Kniha
@@ -158,8 +158,7 @@ Public Class KnihaData
             sqlpocetStranMaxi.CommandText = "SELECT stranka FROM kniha ORDER BY stranka desc"
             ' ExecuteScalar returns the first row, which under the descending order holds the
             ' highest stranka.
-            Dim result As Object = sqlpocetStranMaxi.ExecuteScalar()
-            vysledek.CelkovyPocetStran = result
+            vysledek.CelkovyPocetStran = sqlpocetStranMaxi.ExecuteScalar()
             m_connection.Close()
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Information)
@@ -204,18 +203,17 @@ Public Class KnihaData
                     ' One RichTextBox serves both languages, so the English RTF must be read
                     ' before the Czech file is loaded.
                     helpbox.LoadFile(Base.KnihaPath & drv("cisloknihy") & drv("stranka") & ".rtf")
-                    Dim s As String = helpbox.Rtf()
-                    str.StrankaAng = s
+                    str.StrankaAng = helpbox.Rtf()
                     helpbox.LoadFile(Base.KnihaPath & drv("cisloknihy") & drv("stranka") & "c.rtf")
                     str.StrankaCes = helpbox.Rtf()
                     str.CisloStranky = drv("stranka")
                     str.NovaKapitola = nova
                     For j As Integer = 0 To helpView.Count - 1
-                        Dim helper As DataRowView = helpView(j)
-                        Dim novaVeta As New Veta(helper("idvety"), helper("id"))
-                        novaVeta.AdresarZvuku = helper("cisloknihy")
-                        novaVeta.CisloZvukuAng = helper("zvuk_ang")
-                        novaVeta.TextAng = helper("angveta")
+                        Dim drvVeta As DataRowView = helpView(j)
+                        Dim novaVeta As New Veta(drvVeta("idvety"), drvVeta("id"))
+                        novaVeta.AdresarZvuku = drvVeta("cisloknihy")
+                        novaVeta.CisloZvukuAng = drvVeta("zvuk_ang")
+                        novaVeta.TextAng = drvVeta("angveta")
                         str.addVeta(novaVeta)
                     Next
                     vysledek.pridejStrankuRTF(str)
@@ -243,8 +241,7 @@ Public Class KnihaData
         ' first page.
         helpView = New DataView(m_dsKniha.Tables("kniha"), "cisloknihy = '" + m_idKniha + "'", "id asc", DataViewRowState.CurrentRows)
         If helpView.Count <> 0 Then
-            Dim drvtmp2 As DataRowView = helpView(0)
-            vysledek.AktualniStranaCislo = drvtmp2("stranka")
+            vysledek.AktualniStranaCislo = helpView(0)("stranka")
         End If
         Return vysledek
     End Function
@@ -320,7 +317,7 @@ Public Class KnihaData
     ''' Clears every flagged bookmark, then flags idVety, in the database and in m_dsKniha, so that
     ''' the next call clears this one.
     ''' </summary>
-    Public Function aktualizaceZalozky(ByVal idVety As String)
+    Public Sub aktualizaceZalozky(ByVal idVety As String)
         Dim strw As String = ""
         Dim stareIdVety As New ArrayList
         Dim command As OleDbCommand
@@ -362,7 +359,7 @@ Public Class KnihaData
             MsgBox(ex.Message, MsgBoxStyle.Information)
             m_connection.Close()
         End Try
-    End Function
+    End Sub
 
 
     ''' <summary>
@@ -372,52 +369,52 @@ Public Class KnihaData
     Public Function vratKapitoluSeZalozkou()
         Dim novaVeta As Veta
         Dim idknihynaza As String
-        Dim newDataView As DataView
-        Dim newDataView3 As DataView
+        Dim dvKniha As DataView
+        Dim dvStranka As DataView
         Dim drv As DataRowView
         Dim idvety As String = ""
-        Dim starakapitola As Integer = 0
+        Dim pocetPridanychStran As Integer = 0
         Dim zalozkastranka As Integer
-        newDataView = New DataView(m_dsKniha.Tables("kniha"))
-        newDataView.RowFilter = "zalozka = true"
-        If newDataView.Count = 0 Then
+        dvKniha = New DataView(m_dsKniha.Tables("kniha"))
+        dvKniha.RowFilter = "zalozka = true"
+        If dvKniha.Count = 0 Then
             Return Nothing
         End If
-        drv = newDataView(0)
+        drv = dvKniha(0)
         idknihynaza = drv.Item("cisloknihy")
         Dim vysledek As New Kniha(idknihynaza)
         ' IdZalozky receives the bookmarked sentence's id, as in getKnihu.
         vysledek.IdZalozky = drv.Item("idvety")
-        newDataView.RowFilter = ""
-        newDataView.Sort = "stranka desc"
-        drv = newDataView(0)
+        dvKniha.RowFilter = ""
+        dvKniha.Sort = "stranka desc"
+        drv = dvKniha(0)
         vysledek.CelkovyPocetStran = drv.Item("stranka")
-        newDataView.RowFilter = "cisloknihy ='" + idknihynaza + "'"
-        newDataView.Sort = "stranka desc"
-        drv = newDataView(0)
-        newDataView.Sort = "id asc"
-        newDataView.RowFilter = ""
+        dvKniha.RowFilter = "cisloknihy ='" + idknihynaza + "'"
+        dvKniha.Sort = "stranka desc"
+        drv = dvKniha(0)
+        dvKniha.Sort = "id asc"
+        dvKniha.RowFilter = ""
         ' Only this last Sort and the cleared filter take effect, so the loop below walks every
         ' row by stranka.
-        newDataView.Sort = "stranka asc"
-        drv = newDataView(0)
+        dvKniha.Sort = "stranka asc"
+        drv = dvKniha(0)
         vysledek.CisloPrvniStrany = drv("stranka")
         ' Titles always come from the first knihy row in table order, whichever book carries the
         ' bookmark.
-        Dim newDataView2 As New DataView(m_dsKnihy.Tables("knihy"))
-        Dim drv1 As DataRowView = newDataView2(0)
-        vysledek.NazevKnihyAng = drv1.Item("nazev_ang")
-        vysledek.NazevKnihyCes = drv1.Item("nazev_ces")
+        Dim dvKnihy As New DataView(m_dsKnihy.Tables("knihy"))
+        Dim drvKnihy As DataRowView = dvKnihy(0)
+        vysledek.NazevKnihyAng = drvKnihy.Item("nazev_ang")
+        vysledek.NazevKnihyCes = drvKnihy.Item("nazev_ces")
 
         Dim helpbox As New System.Windows.Forms.RichTextBox
         Dim stara As String = "Default"
         Dim nova As Boolean = False
-        Dim starakapitolachap As Integer = 0
-        For i As Integer = 0 To newDataView.Count - 1
-            drv = newDataView(i)
+        Dim starakapitola As Integer = 0
+        For i As Integer = 0 To dvKniha.Count - 1
+            drv = dvKniha(i)
             Dim cisloknihy As Integer = drv("cisloknihy")
-            If starakapitolachap <> cisloknihy Then
-                starakapitolachap = cisloknihy
+            If starakapitola <> cisloknihy Then
+                starakapitola = cisloknihy
                 nova = True
             Else
                 nova = False
@@ -430,25 +427,24 @@ Public Class KnihaData
 
                 If System.IO.File.Exists(Base.KnihaPath & drv("cisloknihy") & drv("stranka") & ".rtf") And _
                     (System.IO.File.Exists(Base.KnihaPath & drv("cisloknihy") & drv("stranka") & "c.rtf")) Then
-                    starakapitola = starakapitola + 1
-                    newDataView3 = New DataView(m_dsKniha.Tables("kniha"))
-                    newDataView3.RowFilter = "stranka='" & drv("stranka") & "'"
-                    newDataView3.Sort = "id asc"
+                    pocetPridanychStran = pocetPridanychStran + 1
+                    dvStranka = New DataView(m_dsKniha.Tables("kniha"))
+                    dvStranka.RowFilter = "stranka='" & drv("stranka") & "'"
+                    dvStranka.Sort = "id asc"
                     Dim str As New Stranky
                     helpbox.LoadFile(Base.KnihaPath & drv("cisloknihy") & drv("stranka") & ".rtf")
-                    Dim s As String = helpbox.Rtf()
-                    str.StrankaAng = s
+                    str.StrankaAng = helpbox.Rtf()
                     helpbox.LoadFile(Base.KnihaPath & drv("cisloknihy") & drv("stranka") & "c.rtf")
                     str.StrankaCes = helpbox.Rtf()
                     str.CisloStranky = drv("stranka")
                     str.NovaKapitola = nova
-                    For j As Integer = 0 To newDataView3.Count - 1
-                        drv = newDataView3(j)
+                    For j As Integer = 0 To dvStranka.Count - 1
+                        drv = dvStranka(j)
                         If drv.Item("zalozka") = True Then
-                            ' starakapitola counts the pages added, not those skipped for missing
-                            ' files. This is therefore the bookmarked page's index in the book (the
-                            ' third page added gives 3), not its stranka value as in getKnihu.
-                            vysledek.AktualniStranaCislo = starakapitola
+                            ' Pages skipped for missing files are not counted, so this is the
+                            ' bookmarked page's index in the book (the third page added gives 3),
+                            ' not its stranka value as in getKnihu.
+                            vysledek.AktualniStranaCislo = pocetPridanychStran
                             idvety = drv.Item("idvety")
                         End If
                         novaVeta = New Veta(drv("idvety"), drv("id"))

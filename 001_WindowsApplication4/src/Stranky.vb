@@ -161,11 +161,11 @@ Public Class Stranky
         ' Advances only while the current ordinal is below the last one, so the last sentence is
         ' returned again. If the ordinals have a gap, Item returns Nothing and the next line
         ' throws.
-        If Convert.ToInt64(Me.m_poradiPosledniVety) > Convert.ToInt64(Me.m_poradiAktualniVety) Then
+        If Me.m_poradiPosledniVety > Me.m_poradiAktualniVety Then
             Me.m_poradiAktualniVety += 1
         End If
         Dim dalsiVeta As Veta = CType(Me.m_vety.Item(Me.m_poradiAktualniVety.ToString()), Veta)
-        Me.m_aktualniVeta = prevodDoFormatu(dalsiVeta.IdVety.ToString())
+        Me.m_aktualniVeta = prevodDoFormatu(dalsiVeta.IdVety)
         Return dalsiVeta
     End Function
 
@@ -173,11 +173,11 @@ Public Class Stranky
     ''' Nastavi první větu v pořadí jako aktualni,tato stránka již byla opakovaná.Tato metoda pracuje uzajemne s metodou getDalsiVetu
     ''' </summary>
     ''' <remarks>V pripade že vety zacinaji vetou == 0 tak pak se pouzije metoda setPrvniVety(),jinak se pouzije getDalsiVety()</remarks>
-    Public Function setPrvniVetu()
+    Public Sub setPrvniVetu()
         ' Resets the id and the ordinal, so getDalsiVetu goes on from the first sentence.
         Me.m_aktualniVeta = prevodDoFormatu(m_idPrvniVety)
         Me.m_poradiAktualniVety = m_poradiPrvniVety
-    End Function
+    End Sub
 
     ''' <summary>
     ''' Left-pads an id to four digits, for example "7" becomes "0007" and "42" becomes "0042". An
