@@ -89,7 +89,6 @@ Public Class FormCist
         ctenar.MezeraMeziVetami = TrackBarPauza.Value * 0.5
         ' Shows the pause in seconds, half a second per slider step.
         Me.LabelPauza.Text = TrackBarPauza.Value * 0.5 & " s"
-        Dim pomoc As Point = Me.RTBAng.AutoScrollOffset
     End Sub
 
 
@@ -248,9 +247,7 @@ Public Class FormCist
             Me.ButtonNastavZalozku.SizeMode = PictureBoxSizeMode.AutoSize
             Me.ButtonNastavZalozku.Image = Me.ImageListNastavZalozku.Images(0)
             Me.NastavZalozku = False
-            Dim vetaTmp As Veta
-            vetaTmp = stranka.getVetu(idVety)
-            Me.ctenar.nastavZalozku(vetaTmp)
+            Me.ctenar.nastavZalozku(stranka.getVetu(idVety))
         Else
             If Not CteVetu Then
                 Dim idVety As String
@@ -259,9 +256,7 @@ Public Class FormCist
                 Me.RTBAng.Select(pozice + 1, 4)
                 idVety = Me.RTBAng.SelectedText
 
-                Dim vetaTmp As Veta
-                vetaTmp = stranka.getVetu(idVety)
-                Me.ctenar.zvyrazniVetu(vetaTmp)
+                Me.ctenar.zvyrazniVetu(stranka.getVetu(idVety))
             End If
         End If
     End Sub
@@ -270,7 +265,7 @@ Public Class FormCist
 
     End Sub
 
-    Private Sub SkrýtAng_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SkrytAng.CheckedChanged
+    Private Sub SkrytAng_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SkrytAng.CheckedChanged
         If Me.SkrytAng.Checked Then
             Me.RTBAng.Visible = False
         Else
@@ -301,13 +296,11 @@ Public Class FormCist
 
     Private Sub ButtonHelp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonHelp.Click
         If Not CteVetu Then
-            Dim s As System.Diagnostics.Process
             Dim commandLine As String
             Dim kontext As Integer = 200
             ' The help file path is quoted so that an application path with spaces stays one
             ' argument.
             commandLine = " -i  " & kontext & " " & Chr(34) & Base.AppPath & "\help.hlp" & Chr(34)
-            s = New System.Diagnostics.Process
             System.Diagnostics.Process.Start("winhlp32.exe", commandLine)
         End If
     End Sub
@@ -344,8 +337,7 @@ Public Class FormCist
     ''' The end of a chapter is handled exactly as if the user had pressed Stop.
     ''' </summary>
     Private Sub Ctenar_DocetlKapitolu() Handles ctenar.DocetlKapitolu
-        Dim args As New System.EventArgs
-        ButtonStop_Click(Me, args)
+        ButtonStop_Click(Me, EventArgs.Empty)
     End Sub
 
     Private Sub Ctenar_DocetlKnihu() Handles ctenar.DocetlKnihu

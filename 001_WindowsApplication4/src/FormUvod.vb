@@ -130,35 +130,35 @@ Public Class FormUvod
         Dim kapitoly As ArrayList = datakniha.getKapitolyKnihy
 
         For i = 0 To kapitoly.Count - 1
-            Dim label2 As New LinkLabel
-            Dim label1 As New Label
+            Dim odkaz As New LinkLabel
+            Dim popisek As New Label
             kapitola = CType(kapitoly(i), Kniha)
 
-            label2.Size = New Size(45, 16)
-            label1.Size = New Size(180, 16)
-            label2.AutoSize = True
-            label1.AutoSize = True
-            label2.DisabledLinkColor = Color.Silver
-            label2.VisitedLinkColor = Color.Black
-            label2.LinkBehavior = LinkBehavior.HoverUnderline
-            label2.LinkColor = Color.Navy
-            label2.Font = New Font("Tahoma", 9, FontStyle.Bold)
-            label1.Font = New Font("Tahoma", 9, FontStyle.Bold)
-            label2.TabIndex = i
-            label2.TabStop = True
+            odkaz.Size = New Size(45, 16)
+            popisek.Size = New Size(180, 16)
+            odkaz.AutoSize = True
+            popisek.AutoSize = True
+            odkaz.DisabledLinkColor = Color.Silver
+            odkaz.VisitedLinkColor = Color.Black
+            odkaz.LinkBehavior = LinkBehavior.HoverUnderline
+            odkaz.LinkColor = Color.Navy
+            odkaz.Font = New Font("Tahoma", 9, FontStyle.Bold)
+            popisek.Font = New Font("Tahoma", 9, FontStyle.Bold)
+            odkaz.TabIndex = i
+            odkaz.TabStop = True
 
             ' Marking the link visited makes it use the black VisitedLinkColor from the start.
-            label2.Links(0).Visited = True
-            label2.Text = kapitola.NazevKnihyAng
-            label1.Text = kapitola.NazevKnihyCes
-            label2.BackColor = Color.FromArgb(227, 220, 210)
-            label1.BackColor = Color.FromArgb(227, 220, 210)
+            odkaz.Links(0).Visited = True
+            odkaz.Text = kapitola.NazevKnihyAng
+            popisek.Text = kapitola.NazevKnihyCes
+            odkaz.BackColor = Color.FromArgb(227, 220, 210)
+            popisek.BackColor = Color.FromArgb(227, 220, 210)
             ' LinkData holds IdKnihy, but the click handler reads TabIndex instead.
-            label2.Links(0).LinkData = kapitola.IdKnihy
-            Me.Controls.Add(label2)
-            Me.Controls.Add(label1)
+            odkaz.Links(0).LinkData = kapitola.IdKnihy
+            Me.Controls.Add(odkaz)
+            Me.Controls.Add(popisek)
 
-            AddHandler label2.Click, AddressOf LinkLabel_Click
+            AddHandler odkaz.Click, AddressOf LinkLabel_Click
         Next
     End Sub
 
@@ -171,12 +171,12 @@ Public Class FormUvod
     ''' <remarks></remarks>
     Private Sub LinkLabel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles LinkLabel1.Click, LinkLabel2.Click
 
-        Dim linkLabel1 As LinkLabel = CType(sender, LinkLabel)
+        Dim odkaz As LinkLabel = CType(sender, LinkLabel)
         ' The book id comes from the clicked label's TabIndex, padded with "00". For example,
         ' LinkLabel1 has TabIndex 1 and opens "001", and LinkLabel2 opens "002". Reordering tab
         ' stops in the designer therefore changes which book opens.
         Dim datakniha As KnihaData = New KnihaData(Base.conStr, _
-                   "00" & linkLabel1.TabIndex.ToString)
+                   "00" & odkaz.TabIndex.ToString)
         Dim kapitola As Kniha = datakniha.getKnihu
         Dim form As New FormCist(kapitola, Me)
         form.Show()
@@ -217,7 +217,6 @@ Public Class FormUvod
         Dim id As Integer = 10
         ' Quoted as in FormCist, so that an application path with spaces stays one argument.
         path = " -i  " & id & " " & Chr(34) & Base.AppPath & "\help.hlp" & Chr(34)
-        Dim helpProcess As New Process
         Call Process.Start("winhlp32.exe", path)
     End Sub
 
@@ -236,9 +235,7 @@ Public Class FormUvod
     Private Sub PictureBoxTutorial_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxTutorial.Click
         Dim path As String
 
-        Dim id As Integer = 10
         path = Chr(34) & Base.AppPath & "tutorial.htm" & Chr(34)
-        Dim helpProcess As New Process
         ' explorer.exe opens the file with the shell's default handler for .htm. The path is quoted
         ' so that it stays one argument, with its backslashes and spaces.
         Call Process.Start("explorer.exe", path)

@@ -52,27 +52,27 @@ Module Spust
             Fs = New FileStream((Application.StartupPath + "\exception.txt"), FileMode.Append, FileAccess.Write)
         End If
 
-        Dim swFromFile As New StreamWriter(Fs, System.Text.Encoding.Unicode)
+        Dim swToFile As New StreamWriter(Fs, System.Text.Encoding.Unicode)
         Dim t As Date
         t = Date.Now
 
 
         'zapisovat chyby ze zakladnich skupin
 
-        swFromFile.WriteLine()
-        swFromFile.WriteLine("xxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxx")
+        swToFile.WriteLine()
+        swToFile.WriteLine("xxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxx")
         ' Time parts are not zero padded, so 9:05:07 is written as 9:5:7.
-        swFromFile.WriteLine(t.Date & "  -  " & t.Hour & ":" & t.Minute & ":" & t.Second)
-        swFromFile.WriteLine(e.Exception.Message)
-        swFromFile.WriteLine(CType(e.Exception.TargetSite.CallingConvention, Integer))
-        swFromFile.WriteLine(e.Exception.ToString)
-        swFromFile.WriteLine("xxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxx")
-        swFromFile.WriteLine()
+        swToFile.WriteLine(t.Date & "  -  " & t.Hour & ":" & t.Minute & ":" & t.Second)
+        swToFile.WriteLine(e.Exception.Message)
+        swToFile.WriteLine(CType(e.Exception.TargetSite.CallingConvention, Integer))
+        swToFile.WriteLine(e.Exception.ToString)
+        swToFile.WriteLine("xxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxxx")
+        swToFile.WriteLine()
 
 
-        swFromFile.Flush()
+        swToFile.Flush()
 
-        swFromFile.Close()
+        swToFile.Close()
         Fs.Close()
         Try
 
