@@ -10,7 +10,7 @@ Public Class FormStavZpracovaniCD
     ''' UserState, so the UI reads whatever the fields hold when the report is handled.
     ''' </summary>
     Private Class VypalState
-        Public aktulaniZvuk As Integer
+        Public aktualniZvuk As Integer
         Public pocetZvuku As Integer
         Public aktualniLekce As Integer
         Public pocetLekci As Integer
@@ -219,7 +219,7 @@ Public Class FormStavZpracovaniCD
     Private tableVypal As DataTable
     Private VypalujStav As New VypalState
     Private souboryProPrevod As New PrevedSoubory
-    Private aktulaniLekceCislo As Integer = 0
+    Private aktualniLekceCislo As Integer = 0
     Private outputMP3 As Boolean = False
     Private Event prevedDoMp3()
     Private WithEvents vypal As VypalCD
@@ -234,9 +234,9 @@ Public Class FormStavZpracovaniCD
     ''' </summary>
     Private Sub ZmenaAktualnihoZvuku(ByVal cislo As Integer, ByVal celCis As Integer) Handles vypal.eventAktualniZvuk
 
-        VypalujStav.aktulaniZvuk = cislo
+        VypalujStav.aktualniZvuk = cislo
         VypalujStav.pocetZvuku = celCis
-        VypalujStav.aktualniLekce = aktulaniLekceCislo + 1
+        VypalujStav.aktualniLekce = aktualniLekceCislo + 1
         VypalujStav.pocetLekci = lekce.Count
         BackgroundWorker1.ReportProgress(cislo, VypalujStav)
     End Sub
@@ -248,7 +248,7 @@ Public Class FormStavZpracovaniCD
         End If
         ' The loop variable is a field so that ZmenaAktualnihoZvuku can read which lesson is in
         ' progress.
-        For Me.aktulaniLekceCislo = 0 To lekce.Count - 1
+        For Me.aktualniLekceCislo = 0 To lekce.Count - 1
 
             ' Check for cancellation.
             If worker.CancellationPending Then
@@ -256,10 +256,10 @@ Public Class FormStavZpracovaniCD
                 Exit Function
             Else
 
-                tableVypal = getTable(lekce.Item(aktulaniLekceCislo).ToString)
+                tableVypal = getTable(lekce.Item(aktualniLekceCislo).ToString)
                 Dim cestaNazev() As String
-                cestaNazev = vypal.VytvorSoubor(tableVypal, adr, lekce.Item(aktulaniLekceCislo).ToString, _
-                                                aktulaniLekceCislo + 1, lekce.Count, _
+                cestaNazev = vypal.VytvorSoubor(tableVypal, adr, lekce.Item(aktualniLekceCislo).ToString, _
+                                                aktualniLekceCislo + 1, lekce.Count, _
                                                  TypWav.AnglickoCesko)
                 ' Every lesson is queued, but the queue is only used when outputMP3 is True.
                 souboryProPrevod.pridejSoubor(cestaNazev(0), cestaNazev(1))
@@ -307,7 +307,7 @@ Public Class FormStavZpracovaniCD
             StavZpracovani.Maximum = CType(e.UserState, VypalState).pocetZvuku
             ' ProgressBar throws if Value exceeds Maximum, so the value is clamped. It is read once,
             ' since the worker may change it between the check and the assignment.
-            Dim aktualniZvuk As Integer = CType(e.UserState, VypalState).aktulaniZvuk
+            Dim aktualniZvuk As Integer = CType(e.UserState, VypalState).aktualniZvuk
             If StavZpracovani.Maximum >= aktualniZvuk Then
                 StavZpracovani.Value = aktualniZvuk
             Else
@@ -315,7 +315,7 @@ Public Class FormStavZpracovaniCD
             End If
             ' For example, 3 of 8 sounds gives 37.5, and Math.Round rounds half to even, so 38% is
             ' shown. 1 of 8 gives 12.5 and shows 12%.
-            LabelStav.Text = Math.Round(CType(e.UserState, VypalState).aktulaniZvuk / CType(e.UserState, VypalState).pocetZvuku * 100) & "%"
+            LabelStav.Text = Math.Round(CType(e.UserState, VypalState).aktualniZvuk / CType(e.UserState, VypalState).pocetZvuku * 100) & "%"
             LabelLekce.Text = CType(e.UserState, VypalState).aktualniLekce & "/" & CType(e.UserState, VypalState).pocetLekci
         End If
         Me.Refresh()
@@ -341,7 +341,7 @@ Public Class FormStavZpracovaniCD
         End If
 
     End Sub
-    Private Sub prevet() Handles Me.prevedDoMp3
+    Private Sub spustPrevodDoMp3() Handles Me.prevedDoMp3
         BackgroundWorker2.RunWorkerAsync(vypal)
     End Sub
 
@@ -353,7 +353,6 @@ Public Class FormStavZpracovaniCD
             MessageBox.Show("Není dostupný program pro převod do MP3 souboru.", "www.vyrobce.example", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
-        Dim worker As System.ComponentModel.BackgroundWorker = CType(sender, System.ComponentModel.BackgroundWorker)
         e.Result = prevod.prevedSoubory(souboryProPrevod)
     End Sub
     ''' <summary>
@@ -397,27 +396,25 @@ Public Class FormStavZpracovaniCD
     End Sub
     Private Function getTable(ByVal cisloStranky As String) As DataTable
         Dim dvKnihy As DataView = New DataView(dsKnihy.Tables("knihy"))
-        Dim dvaKniha As DataView = New DataView(dsKniha.Tables("kniha"))
+        Dim dvKniha As DataView = New DataView(dsKniha.Tables("kniha"))
 
         ' Quotes are doubled so the page number is a valid RowFilter string literal.
-        dvaKniha.RowFilter = "stranka ='" & cisloStranky.Replace("'", "''") & "'"
-        dvaKniha.Sort = "id asc"
+        dvKniha.RowFilter = "stranka ='" & cisloStranky.Replace("'", "''") & "'"
+        dvKniha.Sort = "id asc"
         ' Item(0) throws when no row has this page, so the lesson must exist in "kniha".
-        Dim rwvKniha As DataRowView = dvaKniha.Item(0)
+        Dim rwvKniha As DataRowView = dvKniha.Item(0)
         dvKnihy.RowFilter = "cisloknihy ='" & rwvKniha("cisloknihy").ToString.Replace("'", "''") & "'"
         ' adr is set here as a side effect and is passed to VytvorSoubor right after this call.
         adr = rwvKniha("cisloknihy")
-        Dim D2 As DataRowView = dvKnihy.Item(0)
-        Dim tableVypal As DataTable = New DataTable(D2("cisloknihy") & "-" & D2("nazev_ces"))
+        Dim rwvKnihy As DataRowView = dvKnihy.Item(0)
+        Dim tableVypal As DataTable = New DataTable(rwvKnihy("cisloknihy") & "-" & rwvKnihy("nazev_ces"))
 
-        Dim myDataColumn As DataColumn = tableVypal.Columns.Add("sloupec1", _
-                                                                    System.Type.GetType("System.String"))
-        myDataColumn = tableVypal.Columns.Add("sloupec2", _
-                                                                    System.Type.GetType("System.String"))
+        tableVypal.Columns.Add("sloupec1", System.Type.GetType("System.String"))
+        tableVypal.Columns.Add("sloupec2", System.Type.GetType("System.String"))
         Dim i As Integer
         ' One row is added per matched record in id order, whatever druhVypal is.
-        For i = 0 To dvaKniha.Count - 1
-            rwvKniha = dvaKniha(i)
+        For i = 0 To dvKniha.Count - 1
+            rwvKniha = dvKniha(i)
             Dim myDataRow As DataRow
             myDataRow = tableVypal.NewRow()
 

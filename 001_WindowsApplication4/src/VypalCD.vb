@@ -26,7 +26,7 @@ Public Class VypalCD
     ''' A Declare without Unicode or Auto passes the paths as ANSI strings. The integer results are
     ''' not checked anywhere in this class.
     ''' </summary>
-    Private Declare Function Convert Lib "mp3player.dll" Alias "ConvertMP3ToWAV" (ByVal srt As String, ByVal dsc As String) As Integer
+    Private Declare Function ConvertMP3ToWAV Lib "mp3player.dll" (ByVal src As String, ByVal dsc As String) As Integer
 
     ''' <summary>
     ''' Callers pass the same destination again and again, so the output is built up by appending
@@ -158,7 +158,7 @@ Public Class VypalCD
         ' 13 files. Fewer than 10 rows gives 0, which the line below raises to 1, so each row gets
         ' its own file.
         Dim koeficient As Integer = table.Rows.Count \ 10
-        Dim temp As Integer = 0
+        Dim davka As Integer = 0
 
         ' Recreates the scratch folder, so any batch files left from an earlier run are removed
         ' before the new ones are appended.
@@ -170,7 +170,7 @@ Public Class VypalCD
         'zde se slouci citaci zvuk ktery ridi oddelovani zvuku
 
         zretezitSoubory(AppPath + "str/" + adr + "_L.wav", disk + ":\smazfdsl\1.wav")
-        ' These intro sounds are appended to 1.wav before any row. The loop makes temp 1 on row 0,
+        ' These intro sounds are appended to 1.wav before any row. The loop makes davka 1 on row 0,
         ' so its first rows are appended to the same file after them.
         zretezitSoubory(AppPath + "str/mez/pauza1.wav", disk + ":\smazfdsl\1.wav")
         zretezitSoubory(AppPath + "str/str_" + stranka + ".wav", disk + ":\smazfdsl\1.wav")
@@ -178,17 +178,17 @@ Public Class VypalCD
 
         For a = 0 To table.Rows.Count - 1
 
-            If (a Mod koeficient = 0) Then temp += 1
+            If (a Mod koeficient = 0) Then davka += 1
             ' Column 0 of the row names the sound. Its .tbr file is converted into a WAV of the
             ' same name in the scratch subfolder.
             transformace(AppPath + "lekce/" + adr + "\" & table.Rows(a).Item(0) & ".tbr", disk + ":\smazfdsl\" + adr + "\" & table.Rows(a).Item(0) & ".wav")
 
             For b = 1 To m_opakovatAng
-                zretezitSoubory(disk + ":\smazfdsl\" + adr + "\" & table.Rows(a).Item(0) & ".wav", disk + ":\smazfdsl\" + CStr(temp) + ".wav")
-                VlozMezeraMeziSlovicky(temp)
+                zretezitSoubory(disk + ":\smazfdsl\" + adr + "\" & table.Rows(a).Item(0) & ".wav", disk + ":\smazfdsl\" + CStr(davka) + ".wav")
+                VlozMezeraMeziSlovicky(davka)
             Next
             ' The pause between pairs follows the row's last repetition.
-            VlozMezeraMeziDvojiciSlovicek(temp)
+            VlozMezeraMeziDvojiciSlovicek(davka)
             ' Progress runs to twice the row count. The first half covers this loop and the second
             ' half covers the merge below.
             RaiseEvent eventAktualniZvuk(a + 1, (table.Rows.Count * 2))
@@ -217,11 +217,11 @@ Public Class VypalCD
             ' table has its own file.
             If IO.File.Exists(disk + ":\" & nazevSouboru.Substring(0, 3) & "_" & stranka & ".wav") Then IO.File.Delete(disk + ":\" & nazevSouboru.Substring(0, 3) & "_" & stranka & ".wav")
 
-            For a = 1 To temp
+            For a = 1 To davka
                 zretezitSoubory(disk + ":\smazfdsl\" + CStr(a) + ".wav", disk + ":\" & nazevSouboru.Substring(0, 3) & "_" & stranka & ".wav")
-                ' a / temp is a Double division that is narrowed to Integer for the event. For
+                ' a / davka is a Double division that is narrowed to Integer for the event. For
                 ' example, 10 rows in 4 batches, after batch 2, gives 10 + 10 * 0.5 = 15 of 20.
-                RaiseEvent eventAktualniZvuk(table.Rows.Count + (table.Rows.Count * (a / temp)), (table.Rows.Count * 2))
+                RaiseEvent eventAktualniZvuk(table.Rows.Count + (table.Rows.Count * (a / davka)), (table.Rows.Count * 2))
             Next
 
             pole(0) = disk + ":\" & nazevSouboru.Substring(0, 3) & "_" & stranka
@@ -232,9 +232,9 @@ Public Class VypalCD
             ' Deleted first because concatenation appends to whatever file is already there.
             If IO.File.Exists(m_cilovySoubor + "\" + nazevSouboru + ".wav") Then IO.File.Delete(m_cilovySoubor + "\" + nazevSouboru + ".wav")
 
-            For a = 1 To temp
+            For a = 1 To davka
                 zretezitSoubory(disk + ":\smazfdsl\" + CStr(a) + ".wav", m_cilovySoubor + "\" + nazevSouboru + ".wav")
-                RaiseEvent eventAktualniZvuk(table.Rows.Count + (table.Rows.Count * (a / temp)), (table.Rows.Count * 2))
+                RaiseEvent eventAktualniZvuk(table.Rows.Count + (table.Rows.Count * (a / davka)), (table.Rows.Count * 2))
             Next
 
             ' Both branches return paths without an extension. In this branch the file actually
@@ -261,7 +261,7 @@ Public Class VypalCD
 
 
     Private Function transformace(ByVal srcFile As String, ByVal dscFile As String) As Integer
-        Return Convert(srcFile, dscFile)
+        Return ConvertMP3ToWAV(srcFile, dscFile)
     End Function
 
     ''' <summary>
@@ -269,32 +269,32 @@ Public Class VypalCD
     ''' such as 0.7, 6 or a negative number, uses the 2 second file. These pauses come from AppPath
     ''' + "mez\", while the intro pause comes from "str/mez/".
     ''' </summary>
-    Private Function VlozMezeraMeziSlovicky(ByVal temp As Integer)
+    Private Function VlozMezeraMeziSlovicky(ByVal davka As Integer)
 
         Select Case m_mezeraMeziSlovicky
 
             Case 0 To 0.5
-                Return concatenate(AppPath + "mez\pauza05.wav", disk + ":\smazfdsl\" + CStr(temp) + ".wav")
+                Return concatenate(AppPath + "mez\pauza05.wav", disk + ":\smazfdsl\" + CStr(davka) + ".wav")
             Case 1
-                Return concatenate(AppPath + "mez\pauza1.wav", disk + ":\smazfdsl\" + CStr(temp) + ".wav")
+                Return concatenate(AppPath + "mez\pauza1.wav", disk + ":\smazfdsl\" + CStr(davka) + ".wav")
             Case 1.5
-                Return concatenate(AppPath + "mez\pauza15.wav", disk + ":\smazfdsl\" + CStr(temp) + ".wav")
+                Return concatenate(AppPath + "mez\pauza15.wav", disk + ":\smazfdsl\" + CStr(davka) + ".wav")
             Case 2
-                Return concatenate(AppPath + "mez\pauza2.wav", disk + ":\smazfdsl\" + CStr(temp) + ".wav")
+                Return concatenate(AppPath + "mez\pauza2.wav", disk + ":\smazfdsl\" + CStr(davka) + ".wav")
             Case 2.5
-                Return concatenate(AppPath + "mez\pauza25.wav", disk + ":\smazfdsl\" + CStr(temp) + ".wav")
+                Return concatenate(AppPath + "mez\pauza25.wav", disk + ":\smazfdsl\" + CStr(davka) + ".wav")
             Case 3
-                Return concatenate(AppPath + "mez\pauza3.wav", disk + ":\smazfdsl\" + CStr(temp) + ".wav")
+                Return concatenate(AppPath + "mez\pauza3.wav", disk + ":\smazfdsl\" + CStr(davka) + ".wav")
             Case 3.5
-                Return concatenate(AppPath + "mez\pauza35.wav", disk + ":\smazfdsl\" + CStr(temp) + ".wav")
+                Return concatenate(AppPath + "mez\pauza35.wav", disk + ":\smazfdsl\" + CStr(davka) + ".wav")
             Case 4
-                Return concatenate(AppPath + "mez\pauza4.wav", disk + ":\smazfdsl\" + CStr(temp) + ".wav")
+                Return concatenate(AppPath + "mez\pauza4.wav", disk + ":\smazfdsl\" + CStr(davka) + ".wav")
             Case 4.5
-                Return concatenate(AppPath + "mez\pauza45.wav", disk + ":\smazfdsl\" + CStr(temp) + ".wav")
+                Return concatenate(AppPath + "mez\pauza45.wav", disk + ":\smazfdsl\" + CStr(davka) + ".wav")
             Case 5
-                Return concatenate(AppPath + "mez\pauza5.wav", disk + ":\smazfdsl\" + CStr(temp) + ".wav")
+                Return concatenate(AppPath + "mez\pauza5.wav", disk + ":\smazfdsl\" + CStr(davka) + ".wav")
             Case Else
-                Return concatenate(AppPath + "mez\pauza2.wav", disk + ":\smazfdsl\" + CStr(temp) + ".wav")
+                Return concatenate(AppPath + "mez\pauza2.wav", disk + ":\smazfdsl\" + CStr(davka) + ".wav")
         End Select
 
     End Function
@@ -303,32 +303,32 @@ Public Class VypalCD
     ''' <summary>
     ''' Same mapping as VlozMezeraMeziSlovicky, applied to m_mezeraMeziDvojiciSlovicek.
     ''' </summary>
-    Private Function VlozMezeraMeziDvojiciSlovicek(ByVal temp As Integer) As Integer
+    Private Function VlozMezeraMeziDvojiciSlovicek(ByVal davka As Integer) As Integer
 
         Select Case m_mezeraMeziDvojiciSlovicek
 
             Case 0 To 0.5
-                Return concatenate(AppPath + "mez\pauza05.wav", disk + ":\smazfdsl\" + CStr(temp) + ".wav")
+                Return concatenate(AppPath + "mez\pauza05.wav", disk + ":\smazfdsl\" + CStr(davka) + ".wav")
             Case 1
-                Return concatenate(AppPath + "mez\pauza1.wav", disk + ":\smazfdsl\" + CStr(temp) + ".wav")
+                Return concatenate(AppPath + "mez\pauza1.wav", disk + ":\smazfdsl\" + CStr(davka) + ".wav")
             Case 1.5
-                Return concatenate(AppPath + "mez\pauza15.wav", disk + ":\smazfdsl\" + CStr(temp) + ".wav")
+                Return concatenate(AppPath + "mez\pauza15.wav", disk + ":\smazfdsl\" + CStr(davka) + ".wav")
             Case 2
-                Return concatenate(AppPath + "mez\pauza2.wav", disk + ":\smazfdsl\" + CStr(temp) + ".wav")
+                Return concatenate(AppPath + "mez\pauza2.wav", disk + ":\smazfdsl\" + CStr(davka) + ".wav")
             Case 2.5
-                Return concatenate(AppPath + "mez\pauza25.wav", disk + ":\smazfdsl\" + CStr(temp) + ".wav")
+                Return concatenate(AppPath + "mez\pauza25.wav", disk + ":\smazfdsl\" + CStr(davka) + ".wav")
             Case 3
-                Return concatenate(AppPath + "mez\pauza3.wav", disk + ":\smazfdsl\" + CStr(temp) + ".wav")
+                Return concatenate(AppPath + "mez\pauza3.wav", disk + ":\smazfdsl\" + CStr(davka) + ".wav")
             Case 3.5
-                Return concatenate(AppPath + "mez\pauza35.wav", disk + ":\smazfdsl\" + CStr(temp) + ".wav")
+                Return concatenate(AppPath + "mez\pauza35.wav", disk + ":\smazfdsl\" + CStr(davka) + ".wav")
             Case 4
-                Return concatenate(AppPath + "mez\pauza4.wav", disk + ":\smazfdsl\" + CStr(temp) + ".wav")
+                Return concatenate(AppPath + "mez\pauza4.wav", disk + ":\smazfdsl\" + CStr(davka) + ".wav")
             Case 4.5
-                Return concatenate(AppPath + "mez\pauza45.wav", disk + ":\smazfdsl\" + CStr(temp) + ".wav")
+                Return concatenate(AppPath + "mez\pauza45.wav", disk + ":\smazfdsl\" + CStr(davka) + ".wav")
             Case 5
-                Return concatenate(AppPath + "mez\pauza5.wav", disk + ":\smazfdsl\" + CStr(temp) + ".wav")
+                Return concatenate(AppPath + "mez\pauza5.wav", disk + ":\smazfdsl\" + CStr(davka) + ".wav")
             Case Else
-                Return concatenate(AppPath + "mez\pauza2.wav", disk + ":\smazfdsl\" + CStr(temp) + ".wav")
+                Return concatenate(AppPath + "mez\pauza2.wav", disk + ":\smazfdsl\" + CStr(davka) + ".wav")
         End Select
     End Function
 
