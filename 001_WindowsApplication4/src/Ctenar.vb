@@ -449,7 +449,7 @@ Public Class Ctenar
     ''' Paints a moving colour band through the English sentence, one character per tick.
     ''' oznacPismeno counts ticks from 1 and oznacVeta.zacatekAng is the band's cursor. In the
     ''' steady phase, with cursor c, the character at c-10 goes back to black, c-9..c-1 is a fading
-    ''' trail, c..c+10 is red (Color.Red equals 255,0,0), and c+11..c+16 fades out.
+    ''' trail, c..c+10 is red, and c+11..c+16 fades out.
     ''' </summary>
     Private Sub podtrhnout()
         Dim delkaVety As Int32 = indexVet.konecAng - indexVet.zacatekAng
@@ -467,13 +467,13 @@ Public Class Ctenar
                     pom1 += 1
                     oznacVeta.zacatekAng += 1
                     m_platnoAng.Select(oznacVeta.zacatekAng - pom1, pom1)
-                    m_platnoAng.SelectionColor = Color.FromArgb(255, 0, 0)
+                    m_platnoAng.SelectionColor = Color.Red
 
                     m_platnoAng.Select(oznacVeta.zacatekAng, 8)
                     m_platnoAng.SelectionColor = Color.Red
 
                     m_platnoAng.Select(oznacVeta.zacatekAng + 8, 3)
-                    m_platnoAng.SelectionColor = Color.FromArgb(255, 0, 0)
+                    m_platnoAng.SelectionColor = Color.Red
 
                     m_platnoAng.Select(oznacVeta.zacatekAng + 11, 3)
                     m_platnoAng.SelectionColor = Color.FromArgb(255, 92, 92)
@@ -488,16 +488,16 @@ Public Class Ctenar
                     oznacVeta.zacatekAng += 1
 
                     m_platnoAng.Select(oznacVeta.zacatekAng - pom2 - 3, pom2)
-                    m_platnoAng.SelectionColor = Color.FromArgb(255, 0, 0)
+                    m_platnoAng.SelectionColor = Color.Red
 
                     m_platnoAng.Select(oznacVeta.zacatekAng - 3, 3)
-                    m_platnoAng.SelectionColor = Color.FromArgb(255, 0, 0)
+                    m_platnoAng.SelectionColor = Color.Red
 
                     m_platnoAng.Select(oznacVeta.zacatekAng, 8)
                     m_platnoAng.SelectionColor = Color.Red
 
                     m_platnoAng.Select(oznacVeta.zacatekAng + 8, 3)
-                    m_platnoAng.SelectionColor = Color.FromArgb(255, 0, 0)
+                    m_platnoAng.SelectionColor = Color.Red
 
                     m_platnoAng.Select(oznacVeta.zacatekAng + 11, 3)
                     m_platnoAng.SelectionColor = Color.FromArgb(255, 92, 92)
@@ -518,13 +518,13 @@ Public Class Ctenar
                     m_platnoAng.SelectionColor = Color.FromArgb(255, 92, 92)
 
                     m_platnoAng.Select(oznacVeta.zacatekAng - 3, 3)
-                    m_platnoAng.SelectionColor = Color.FromArgb(255, 0, 0)
+                    m_platnoAng.SelectionColor = Color.Red
 
                     m_platnoAng.Select(oznacVeta.zacatekAng, 8)
                     m_platnoAng.SelectionColor = Color.Red
 
                     m_platnoAng.Select(oznacVeta.zacatekAng + 8, 3)
-                    m_platnoAng.SelectionColor = Color.FromArgb(255, 0, 0)
+                    m_platnoAng.SelectionColor = Color.Red
 
                     m_platnoAng.Select(oznacVeta.zacatekAng + 11, 3)
                     m_platnoAng.SelectionColor = Color.FromArgb(255, 92, 92)
@@ -560,13 +560,13 @@ Public Class Ctenar
                     m_platnoAng.SelectionColor = Color.FromArgb(255, 92, 92)
 
                     m_platnoAng.Select(oznacVeta.zacatekAng - 3, 3)
-                    m_platnoAng.SelectionColor = Color.FromArgb(255, 0, 0)
+                    m_platnoAng.SelectionColor = Color.Red
 
                     m_platnoAng.Select(oznacVeta.zacatekAng, 8)
                     m_platnoAng.SelectionColor = Color.Red
 
                     m_platnoAng.Select(oznacVeta.zacatekAng + 8, 3)
-                    m_platnoAng.SelectionColor = Color.FromArgb(255, 0, 0)
+                    m_platnoAng.SelectionColor = Color.Red
 
                     m_platnoAng.Select(oznacVeta.zacatekAng + 11, 3)
                     m_platnoAng.SelectionColor = Color.FromArgb(255, 92, 92)
@@ -591,13 +591,13 @@ Public Class Ctenar
                     m_platnoAng.SelectionColor = Color.FromArgb(255, 92, 92)
 
                     m_platnoAng.Select(oznacVeta.zacatekAng - 3, 3)
-                    m_platnoAng.SelectionColor = Color.FromArgb(255, 0, 0)
+                    m_platnoAng.SelectionColor = Color.Red
 
                     m_platnoAng.Select(oznacVeta.zacatekAng, 8)
                     m_platnoAng.SelectionColor = Color.Red
 
                     m_platnoAng.Select(oznacVeta.zacatekAng + 8, 3)
-                    m_platnoAng.SelectionColor = Color.FromArgb(255, 0, 0)
+                    m_platnoAng.SelectionColor = Color.Red
 
                     m_platnoAng.Select(oznacVeta.zacatekAng + 11, 3)
                     m_platnoAng.SelectionColor = Color.FromArgb(255, 92, 92)
@@ -620,13 +620,13 @@ Public Class Ctenar
                     m_platnoAng.SelectionColor = Color.FromArgb(255, 92, 92)
 
                     m_platnoAng.Select(oznacVeta.zacatekAng - 3, 3)
-                    m_platnoAng.SelectionColor = Color.FromArgb(255, 0, 0)
+                    m_platnoAng.SelectionColor = Color.Red
 
                     m_platnoAng.Select(oznacVeta.zacatekAng, 8)
                     m_platnoAng.SelectionColor = Color.Red
 
                     m_platnoAng.Select(oznacVeta.zacatekAng + 8, 3)
-                    m_platnoAng.SelectionColor = Color.FromArgb(255, 0, 0)
+                    m_platnoAng.SelectionColor = Color.Red
 
                     m_platnoAng.Select(oznacVeta.zacatekAng + 11 - pom2, pom2)
                     m_platnoAng.SelectionColor = Color.FromArgb(255, 92, 92)
@@ -645,13 +645,13 @@ Public Class Ctenar
                     m_platnoAng.SelectionColor = Color.FromArgb(255, 92, 92)
 
                     m_platnoAng.Select(oznacVeta.zacatekAng - 3, 3)
-                    m_platnoAng.SelectionColor = Color.FromArgb(255, 0, 0)
+                    m_platnoAng.SelectionColor = Color.Red
 
                     m_platnoAng.Select(oznacVeta.zacatekAng, 8)
                     m_platnoAng.SelectionColor = Color.Red
 
                     m_platnoAng.Select(oznacVeta.zacatekAng + 8 - pom3, 3 - pom3)
-                    m_platnoAng.SelectionColor = Color.FromArgb(255, 0, 0)
+                    m_platnoAng.SelectionColor = Color.Red
 
                     m_platnoAng.Select(oznacVeta.zacatekAng, 0)
                 Case (delkaVety - 7) To (delkaVety - 2)

@@ -271,7 +271,7 @@ Public Class FormStavZpracovaniCD
         BackgroundWorker1.CancelAsync()
     End Function
 
-    Private Sub ButtonStorno_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonStorno.Click
+    Private Sub ButtonStorno_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonStorno.Click
         ' The flag makes the next ProgressChanged show LabelUkoncit instead of updating progress.
         ' That handler resets it to False.
         VypalujStav.ukoncitLekci = True
