@@ -145,15 +145,8 @@ Public Class PrintComponent
             tab.Range.Font.Size = 12
             tab.Columns.DistributeWidth()
             'Ohraničení tabulky
-            tab.Borders.InsideLineStyle = Word.WdLineStyle.wdLineStyleSingle
-            tab.Borders.InsideLineWidth = Word.WdLineWidth.wdLineWidth050pt
-            tab.Borders.InsideColorIndex = Word.WdColorIndex.wdBlack
-            tab.Borders.OutsideLineStyle = Word.WdLineStyle.wdLineStyleSingle
-            tab.Borders.OutsideLineWidth = Word.WdLineWidth.wdLineWidth050pt
-            tab.Borders.OutsideColorIndex = Word.WdColorIndex.wdBlack
             ' 0.5 cm is about 14.17 pt of padding above and below each cell.
-            tab.TopPadding = ApWord.CentimetersToPoints(0.5)
-            tab.BottomPadding = ApWord.CentimetersToPoints(0.5)
+            Ohranic(ApWord, tab, 0.5)
 
             'Vytvoření tabulky ohraničení (druhá)
             With doc.Tables(1)
@@ -174,20 +167,8 @@ Public Class PrintComponent
             tab.Columns.SetWidth(ApWord.CentimetersToPoints(8), Word.WdRulerStyle.wdAdjustProportional)
 
             For j = 2 To 3
-                'Odkaz na poslední odstavec
-                myParagraph = doc.Paragraphs.Count - 1
-                myRange = doc.Paragraphs(myParagraph).Range
                 ' The heading number matches the table index j that this pass creates.
-                myRange.InsertBefore("Document Statistics " & j)
-                myRange.Font.Name = "Verdana"
-                myRange.Font.Size = 16
-
-                ' These four paragraphs give the next statistics table a paragraph of its own.
-                ' Count - 3 then picks one with paragraphs still after it.
-                rngDoc.InsertParagraphAfter()
-                rngDoc.InsertParagraphAfter()
-                rngDoc.InsertParagraphAfter()
-                rngDoc.InsertParagraphAfter()
+                VlozNadpis(doc, rngDoc, "Document Statistics " & j)
                 myParagraph = doc.Paragraphs.Count - 3
                 myRange = doc.Paragraphs(myParagraph).Range
                 doc.Tables.Add(myRange, 5, 2)
@@ -271,7 +252,7 @@ Public Class PrintComponent
             Dim i, j As Integer
             'j = 1 přední strana, j = 2 zadní strana
             For j = 1 To 2
-                If j = 2 Then NovaStrana(doc, rngDoc, "Kartičky - zadní strana")
+                If j = 2 Then VlozNadpis(doc, rngDoc, vbFormFeed & "Kartičky - zadní strana")
                 myParagraph = doc.Paragraphs.Count - 3
                 myRange = doc.Paragraphs(myParagraph).Range
                 doc.Tables.Add(myRange, (table.Rows.Count + CardsInRow - 1) \ CardsInRow, CardsInRow)
@@ -331,7 +312,7 @@ Public Class PrintComponent
             Dim i, j As Integer
             'j = 1 otázky (číslo, slovo, místo pro odpověď), j = 2 řešení (číslo, překlad)
             For j = 1 To 2
-                If j = 2 Then NovaStrana(doc, rngDoc, "Řešení")
+                If j = 2 Then VlozNadpis(doc, rngDoc, vbFormFeed & "Řešení")
                 myParagraph = doc.Paragraphs.Count - 3
                 myRange = doc.Paragraphs(myParagraph).Range
                 doc.Tables.Add(myRange, table.Rows.Count, If(j = 1, 3, 2))
@@ -363,12 +344,13 @@ Public Class PrintComponent
 
 
     ''' <summary>
-    ''' The second part of PrintCards and PrintTest: a heading on a new page (vbFormFeed is the page
-    ''' break in the text) and four empty paragraphs, so that Count - 3 then picks one for its table.
+    ''' A heading in the last paragraph (PrintCards and PrintTest start it with vbFormFeed, the page
+    ''' break in the text, for their second part) and four empty paragraphs, so that Count - 3 then
+    ''' picks one with paragraphs still after it for the next table.
     ''' </summary>
-    Private Sub NovaStrana(ByVal doc As Word.Document, ByVal rngDoc As Word.Range, ByVal nadpis As String)
+    Private Sub VlozNadpis(ByVal doc As Word.Document, ByVal rngDoc As Word.Range, ByVal nadpis As String)
         Dim myRange As Word.Range = doc.Paragraphs(doc.Paragraphs.Count - 1).Range
-        myRange.InsertBefore(vbFormFeed & nadpis)
+        myRange.InsertBefore(nadpis)
         myRange.Font.Name = "Verdana"
         myRange.Font.Size = 16
         rngDoc.InsertParagraphAfter()
@@ -378,8 +360,8 @@ Public Class PrintComponent
     End Sub
 
     ''' <summary>
-    ''' Single black lines inside and around the table, as in PrintA4, and the padding in cm above
-    ''' and below each cell.
+    ''' Single black lines inside and around the table, and the padding in cm above and below each
+    ''' cell.
     ''' </summary>
     Private Sub Ohranic(ByVal ApWord As Word.Application, ByVal tab As Word.Table, ByVal odsazeni As Single)
         tab.Borders.InsideLineStyle = Word.WdLineStyle.wdLineStyleSingle
@@ -426,14 +408,7 @@ Public Class PrintComponent
             tab.Range.Font.Size = 12
             tab.Columns.DistributeWidth()
             'Ohraničení tabulky
-            tab.Borders.InsideLineStyle = Word.WdLineStyle.wdLineStyleSingle
-            tab.Borders.InsideLineWidth = Word.WdLineWidth.wdLineWidth050pt
-            tab.Borders.InsideColorIndex = Word.WdColorIndex.wdBlack
-            tab.Borders.OutsideLineStyle = Word.WdLineStyle.wdLineStyleSingle
-            tab.Borders.OutsideLineWidth = Word.WdLineWidth.wdLineWidth050pt
-            tab.Borders.OutsideColorIndex = Word.WdColorIndex.wdBlack
-            tab.TopPadding = ApWord.CentimetersToPoints(0.5)
-            tab.BottomPadding = ApWord.CentimetersToPoints(0.5)
+            Ohranic(ApWord, tab, 0.5)
 
             'Vytvoření tabulky ohraničení (druhá)
             With doc.Tables(1)
@@ -449,17 +424,7 @@ Public Class PrintComponent
             tab.Columns.SetWidth(ApWord.CentimetersToPoints(8), Word.WdRulerStyle.wdAdjustProportional)
 
             For j = 2 To 3
-                'Odkaz na poslední odstavec
-                myParagraph = doc.Paragraphs.Count - 1
-                myRange = doc.Paragraphs(myParagraph).Range
-                myRange.InsertBefore("Document Statistics " & j)
-                myRange.Font.Name = "Verdana"
-                myRange.Font.Size = 16
-
-                rngDoc.InsertParagraphAfter()
-                rngDoc.InsertParagraphAfter()
-                rngDoc.InsertParagraphAfter()
-                rngDoc.InsertParagraphAfter()
+                VlozNadpis(doc, rngDoc, "Document Statistics " & j)
                 myParagraph = doc.Paragraphs.Count - 3
                 myRange = doc.Paragraphs(myParagraph).Range
                 doc.Tables.Add(myRange, 5, 2)
